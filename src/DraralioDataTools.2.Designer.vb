@@ -1,5 +1,5 @@
 Partial Public Class DraralioDataTools
-    Inherits ISH.PlugInLib.AbstractPlugInUC
+    Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
 
     Friend WithEvents GroupBox9 As System.Windows.Forms.GroupBox
@@ -14,8 +14,8 @@ Partial Public Class DraralioDataTools
     Friend WithEvents TextBox11 As System.Windows.Forms.TextBox
     Friend WithEvents cmbKat As System.Windows.Forms.ComboBox
     Friend WithEvents FlowLayoutPanel1 As System.Windows.Forms.FlowLayoutPanel
-    Friend WithEvents DataGridFilterBox1 As ISH.DataGridFilterBox
-    Friend WithEvents dgOrdner As ISH.ISH_DataGridView
+    Friend WithEvents DataGridFilterBox1 As TORTERIO.DataGridFilterBox
+    Friend WithEvents dgOrdner As TORTERIO.TORTERIO_DataGridView
     Friend WithEvents lbAnzahl As System.Windows.Forms.Label
     Friend WithEvents tbFehler As System.Windows.Forms.TextBox
     Friend WithEvents cmdOrdnerAnpassen As System.Windows.Forms.Button

@@ -3,9 +3,9 @@ Imports System.IO
 Imports System.Collections.Generic
 Imports System.Data.Common
 Imports System.Windows.Forms
-Imports ISH.LogHandler
+Imports TORTERIO.LogHandler
 Imports Microsoft.Reporting.WinForms
-Imports ISH.PlugInLib
+Imports TORTERIO.PlugInLib
 
 Partial Public Class DraralioDataTools
     Inherits AbstractPlugInUC
@@ -316,7 +316,7 @@ Partial Public Class DraralioDataTools
                 End If
             Catch ex As Exception
                 ' Errors for one plan are logged, and the loop continues with the next plan.
-                ISH.LogHandler.ShowError(GetType(DraralioDataTools), "Fehler " & dwf & " " & ex.Message, ex)
+                TORTERIO.LogHandler.ShowError(GetType(DraralioDataTools), "Fehler " & dwf & " " & ex.Message, ex)
             End Try
         Next
         'Reporting keine Raumdaten
@@ -376,7 +376,7 @@ Partial Public Class DraralioDataTools
         Next
         Dim parameters As New List(Of DbParameter)
         For Each row As DataRow In tbl.Rows
-            Dim pUM As New ISH.BLL.InsertUpateManager(m_ds, fullTable)
+            Dim pUM As New TORTERIO.BLL.InsertUpateManager(m_ds, fullTable)
             For Each col As DataColumn In tbl.Columns
                 ' id, dwg_name_full and dwg_name_rel are not copied. Every other column is passed
                 ' under its lower-cased name.
@@ -396,7 +396,7 @@ Partial Public Class DraralioDataTools
             f.ShowDialog()
         Catch ex As Exception
             ' Errors are only logged, not shown to the user.
-            ISH.LogHandler.LogError(GetType(DraralioDataTools), "fehler", ex)
+            TORTERIO.LogHandler.LogError(GetType(DraralioDataTools), "fehler", ex)
         End Try
     End Sub
 

@@ -1,5 +1,5 @@
 Partial Class DraralioDataTools
-    Inherits ISH.PlugInLib.AbstractPlugInUC
+    Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
     Friend WithEvents colDelete As System.Windows.Forms.DataGridViewImageColumn
     Friend WithEvents lblInfo As System.Windows.Forms.Label
@@ -16,7 +16,7 @@ Partial Class DraralioDataTools
     Friend WithEvents cmdKostenUpdate As System.Windows.Forms.Button
     Friend WithEvents panelAbt As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents Label11 As System.Windows.Forms.Label
-    Friend WithEvents dgAbteilungen As ISH.ISH_DataGridView
+    Friend WithEvents dgAbteilungen As TORTERIO.TORTERIO_DataGridView
     Friend WithEvents colID As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents colAbtname As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents colAbtlang As System.Windows.Forms.DataGridViewTextBoxColumn
@@ -54,7 +54,7 @@ Partial Class DraralioDataTools
     Friend WithEvents TableLayoutPanel2 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents cmdSaveModulname As System.Windows.Forms.Button
     Friend WithEvents cmdClose As System.Windows.Forms.Button
-    Friend WithEvents dgAnzeigetexte As ISH.ISH_DataGridView
+    Friend WithEvents dgAnzeigetexte As TORTERIO.TORTERIO_DataGridView
     Friend WithEvents cbModulnamen As System.Windows.Forms.ComboBox
     Friend WithEvents Label8 As System.Windows.Forms.Label
     Friend WithEvents Panel8 As System.Windows.Forms.Panel

@@ -1,20 +1,20 @@
-Imports ISH.Utilites
+Imports TORTERIO.Utilites
 Imports Secure.Interface
-Imports ISH.PlugInLib
-Imports ISH.XMLStructure
-Imports ISH.Modules.SELDELOR_BRABELIX
-Imports ISH.Utilites.Helper
+Imports TORTERIO.PlugInLib
+Imports TORTERIO.XMLStructure
+Imports TORTERIO.Modules.SELDELOR_BRABELIX
+Imports TORTERIO.Utilites.Helper
 
 
-Imports ISH.BLL
+Imports TORTERIO.BLL
 Imports System.ComponentModel
 
 <PlugInInfo("Datenwartung", True, "Verschiedenste Datenwartungen und Aufgaben.", False, "", True), _
  SecurityInfo("Datenwartung")> _
 Partial Public Class DraralioDataTools
-    Inherits ISH.PlugInLib.AbstractPlugInUC
+    Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
-    Private m_ds As ISHDataSource
+    Private m_ds As TORTERIODataSource
     Private m_PluginManager As PlugInManager
     Private m_SecPolicy As Secure.Interface.ISecurityPolicy
     Private m_SecPolicyBelegung As Secure.Interface.ISecurityPolicy
@@ -43,16 +43,16 @@ Partial Public Class DraralioDataTools
         InitializeComponent()
         ' The three policies are read once, at construction. Belegung and Kosten come from other
         ' modules' names, and these rights gate parts of this control.
-        m_SecPolicy = ISH.PlugInLib.PlugInManager.Instance.SecurityProvider.GetInheritedSecPolicy(ProvidedName)
-        m_SecPolicyBelegung = ISH.PlugInLib.PlugInManager.Instance.SecurityProvider.GetInheritedSecPolicy("Belegungsmanagement")
-        m_SecPolicyKosten = ISH.PlugInLib.PlugInManager.Instance.SecurityProvider.GetInheritedSecPolicy("Kostenstellen_Versionsverwaltung")
+        m_SecPolicy = TORTERIO.PlugInLib.PlugInManager.Instance.SecurityProvider.GetInheritedSecPolicy(ProvidedName)
+        m_SecPolicyBelegung = TORTERIO.PlugInLib.PlugInManager.Instance.SecurityProvider.GetInheritedSecPolicy("Belegungsmanagement")
+        m_SecPolicyKosten = TORTERIO.PlugInLib.PlugInManager.Instance.SecurityProvider.GetInheritedSecPolicy("Kostenstellen_Versionsverwaltung")
 
         ' Only the designer-defined columns are shown.
         Me.dgAbteilungen.AutoGenerateColumns = False
 
         ' If there is no current user, m_UID keeps its default of 0.
-        If ISH.PlugInLib.PlugInManager.Instance.SecurityProvider.CurrentUser Is Nothing = False Then
-            m_UID = ISH.PlugInLib.PlugInManager.Instance.SecurityProvider.CurrentUser.ID
+        If TORTERIO.PlugInLib.PlugInManager.Instance.SecurityProvider.CurrentUser Is Nothing = False Then
+            m_UID = TORTERIO.PlugInLib.PlugInManager.Instance.SecurityProvider.CurrentUser.ID
         End If
 
         ' Add any initialization after the InitializeComponent() call.
@@ -75,7 +75,7 @@ Partial Public Class DraralioDataTools
 
         ' Cleanup is enabled for one fixed account name, compared case-insensitively, or for a
         ' GroupLevel of 90 or lower.
-        cmdRKVCleanUp.Enabled = (ISH.Utilites.Info.UserName.ToUpper = ("SELDELOR-BRABELIX\" & "u00000001").ToUpper Or oPolicy.GroupLevel <= 90)
+        cmdRKVCleanUp.Enabled = (TORTERIO.Utilites.Info.UserName.ToUpper = ("SELDELOR-BRABELIX\" & "u00000001").ToUpper Or oPolicy.GroupLevel <= 90)
 
         Me.ResumeLayout(True)
 

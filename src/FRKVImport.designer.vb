@@ -37,12 +37,12 @@ Partial Class FRKVImport
         Me.cmdClose = New System.Windows.Forms.Button()
         Me.TabControl1 = New System.Windows.Forms.TabControl()
         Me.tpDWF = New System.Windows.Forms.TabPage()
-        Me.dgdwf = New ISH.ISH_DataGridView()
+        Me.dgdwf = New TORTERIO.TORTERIO_DataGridView()
         Me.cms = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.cmsAlleGleich = New System.Windows.Forms.ToolStripMenuItem()
         Me.cmnuChkSelektierte = New System.Windows.Forms.ToolStripMenuItem()
         Me.tpDWG = New System.Windows.Forms.TabPage()
-        Me.dgdwg = New ISH.ISH_DataGridView()
+        Me.dgdwg = New TORTERIO.TORTERIO_DataGridView()
         Me.cmsDWG = New System.Windows.Forms.ContextMenuStrip(Me.components)
         Me.cmsDWGAuswahl = New System.Windows.Forms.ToolStripMenuItem()
         Me.cmnuAlle = New System.Windows.Forms.ToolStripMenuItem()
@@ -281,7 +281,7 @@ Partial Class FRKVImport
         '
         Me.Panel1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.Panel1.BackColor = ISH.ISH_Theming.Theming.CurrentTheme.AccentColor
+        Me.Panel1.BackColor = TORTERIO.TORTERIO_Theming.Theming.CurrentTheme.AccentColor
         Me.Panel1.Location = New System.Drawing.Point(13, 38)
         Me.Panel1.Name = "Panel1"
         Me.Panel1.Size = New System.Drawing.Size(1172, 4)
@@ -379,8 +379,8 @@ Partial Class FRKVImport
     Friend WithEvents cmdImportRKV As System.Windows.Forms.Button
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents cmdFileAuswahl As System.Windows.Forms.Button
-    Friend WithEvents dgdwf As ISH.ISH_DataGridView
-    Friend WithEvents dgdwg As ISH.ISH_DataGridView
+    Friend WithEvents dgdwf As TORTERIO.TORTERIO_DataGridView
+    Friend WithEvents dgdwg As TORTERIO.TORTERIO_DataGridView
     Friend WithEvents cms As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents cmsAlleGleich As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents cmsDWG As System.Windows.Forms.ContextMenuStrip

@@ -2,11 +2,11 @@ Imports System.IO
 Imports System.Text
 Imports Ionic.Zip
 Imports CloudServices
-Imports ISH
-Imports ISH.XMLStructure
+Imports TORTERIO
+Imports TORTERIO.XMLStructure
 Public Class FRKVImport
-    Private m_ds As ISHDataSource
-    Private m_PluginManager As ISH.PlugInLib.PlugInManager
+    Private m_ds As TORTERIODataSource
+    Private m_PluginManager As TORTERIO.PlugInLib.PlugInManager
     Private m_TempFolder As String
     Private m_DWGPfad As String = ""
     Private m_DWFPfad As String = ""
@@ -29,7 +29,7 @@ Public Class FRKVImport
     Private m_Count As Integer = 0
 #End Region
 
-    Public Sub New(ByVal ds As ISHDataSource, pluginManager As ISH.PlugInLib.PlugInManager)
+    Public Sub New(ByVal ds As TORTERIODataSource, pluginManager As TORTERIO.PlugInLib.PlugInManager)
         InitializeComponent()
         m_ds = ds
         m_PluginManager = pluginManager
@@ -53,7 +53,7 @@ Public Class FRKVImport
             cmdSpalte.UseColumnTextForButtonValue = True
             dgdwf.Columns.Add(cmdSpalte)
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FRKVImport), "Fehler beim Laden der RKV-View Plandaten Struktur." & vbNewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FRKVImport), "Fehler beim Laden der RKV-View Plandaten Struktur." & vbNewLine & ex.Message, ex)
         End Try
     End Sub
     Private Sub LoadDGDWGStruktur()
@@ -76,7 +76,7 @@ Public Class FRKVImport
             cmdSpalte.UseColumnTextForButtonValue = True
             dgdwg.Columns.Add(cmdSpalte)
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FRKVImport), "Fehler beim Laden der AutoCAD Plandaten Struktur." & vbNewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FRKVImport), "Fehler beim Laden der AutoCAD Plandaten Struktur." & vbNewLine & ex.Message, ex)
         End Try
     End Sub
     Private Sub cmdImportRKV_Click(sender As Object, e As EventArgs) Handles cmdImportRKV.Click
@@ -182,7 +182,7 @@ Public Class FRKVImport
             BLL.FMCommon.ShowMeldungsFenster(m_Meldung.ToString, 800, 600, "Importinformation")
             MsgBox("Import erfolgreich abgeschlossen.", MsgBoxStyle.Information, "Import...")
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(DraralioDataTools), "Fehler beim Import der RKV Daten." & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(DraralioDataTools), "Fehler beim Import der RKV Daten." & ex.Message, ex)
         End Try
 
     End Sub
@@ -285,7 +285,7 @@ Public Class FRKVImport
 
             End If
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FRKVImport), "Fehler beim Import!" & vbNewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FRKVImport), "Fehler beim Import!" & vbNewLine & ex.Message, ex)
         End Try
     End Sub
     Private Sub cmdFileAuswahl_Click(sender As Object, e As EventArgs) Handles cmdFileAuswahl.Click
@@ -293,11 +293,11 @@ Public Class FRKVImport
             Dim ofd As New OpenFileDialog
             ofd.Filter = "RKV Exports (*.rkvexp)|*.rkvexp"
             If ofd.ShowDialog() = DialogResult.OK Then
-                Dim fpr As New ISH.FProgress
+                Dim fpr As New TORTERIO.FProgress
                 fpr.Caption = "Daten werden verarbeitet"
                 fpr.Show()
                 Dim ZipFile As ZipFile = ZipFile.Read(ofd.FileName)
-                m_TempFolder = Path.Combine(ISH.Utilites.Info.TempFolder, Guid.NewGuid.ToString)
+                m_TempFolder = Path.Combine(TORTERIO.Utilites.Info.TempFolder, Guid.NewGuid.ToString)
                 For Each entry As ZipEntry In ZipFile
                     If IsInsideFolder(m_TempFolder, entry.FileName) Then
                         entry.Extract(m_TempFolder)
@@ -366,7 +366,7 @@ Public Class FRKVImport
                 cmdImportRKV.Enabled = True
             End If
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FRKVImport), "Fehler beim analysieren des Datenexports." & vbNewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FRKVImport), "Fehler beim analysieren des Datenexports." & vbNewLine & ex.Message, ex)
         End Try
 
     End Sub
@@ -378,21 +378,21 @@ Public Class FRKVImport
                     Dim error_msg As String = Nothing
                     Dim doc_cat As CloudServices.CloudServices.DOC_CAT = CloudServices.CloudServices.DOC_CAT.SERVICES_EXPORTROOT
                     Dim doc_wid As CloudServices.CloudServices.DOC_WID = CloudServices.CloudServices.DOC_WID.PARTNER_DATA_COMMON_EXPORT_RKV
-                    Dim doc As ISH.BLL.Documents.Document = CloudServices.Dialogs.GetDocumentDialog_SelectHID(service, CloudServices.CloudServices.CurrentUser.UserName, CloudServices.CloudServices.CurrentUser.Password, doc_cat, doc_wid, error_msg, System.Windows.Application.Current.MainWindow)
+                    Dim doc As TORTERIO.BLL.Documents.Document = CloudServices.Dialogs.GetDocumentDialog_SelectHID(service, CloudServices.CloudServices.CurrentUser.UserName, CloudServices.CloudServices.CurrentUser.Password, doc_cat, doc_wid, error_msg, System.Windows.Application.Current.MainWindow)
                     If doc Is Nothing AndAlso error_msg Is Nothing Then
                     Else
                         If doc Is Nothing AndAlso Not error_msg Is Nothing Then
-                            ISH.LogHandler.ShowError(GetType(FRKVImport), "Fehler beim auswählen des Datenexports." & vbNewLine & error_msg, New Exception(error_msg))
+                            TORTERIO.LogHandler.ShowError(GetType(FRKVImport), "Fehler beim auswählen des Datenexports." & vbNewLine & error_msg, New Exception(error_msg))
                         Else
                             ' Export
 
-                            Dim fpr As New ISH.FProgress
+                            Dim fpr As New TORTERIO.FProgress
                             fpr.Caption = "Daten werden verarbeitet"
                             fpr.Show()
                             Using mstrm As New System.IO.MemoryStream(doc.Data)
 
                                 Dim ZipFile As ZipFile = ZipFile.Read(mstrm)
-                                m_TempFolder = Path.Combine(ISH.Utilites.Info.TempFolder, Guid.NewGuid.ToString)
+                                m_TempFolder = Path.Combine(TORTERIO.Utilites.Info.TempFolder, Guid.NewGuid.ToString)
                                 For Each f As ZipEntry In ZipFile
                                     If IsInsideFolder(m_TempFolder, f.FileName) Then
                                         f.Extract(m_TempFolder)
@@ -442,7 +442,7 @@ Public Class FRKVImport
             End If
 
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FRKVImport), "Fehler beim analysieren des Datenexports." & vbNewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FRKVImport), "Fehler beim analysieren des Datenexports." & vbNewLine & ex.Message, ex)
         End Try
 
     End Sub
@@ -452,11 +452,11 @@ Public Class FRKVImport
                 Try
                     Directory.Delete(m_TempFolder, True)
                 Catch ex As Exception
-                    ISH.LogHandler.ShowError(GetType(FRKVImport), "Fehler beim Löschen der Temporären Daten auf " & m_TempFolder & ".", ex)
+                    TORTERIO.LogHandler.ShowError(GetType(FRKVImport), "Fehler beim Löschen der Temporären Daten auf " & m_TempFolder & ".", ex)
                 End Try
             End If
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FRKVImport), "Fehler beim Löschen der Tempfiles " & vbNewLine & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FRKVImport), "Fehler beim Löschen der Tempfiles " & vbNewLine & ex.Message, ex)
         End Try
 
     End Sub
@@ -527,7 +527,7 @@ Public Class FRKVImport
                 MsgBox("Fehler beim Auslesen aus dem FMS-Baum" & vbNewLine & "Bitte kontrollieren Sie ob das Modul(FMS-Baum) geöffnet ist", MsgBoxStyle.Exclamation)
             End If
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FRKVImport), "Fehler bei der Ausgabe DWF" & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FRKVImport), "Fehler bei der Ausgabe DWF" & ex.Message, ex)
         End Try
 
     End Sub
@@ -600,7 +600,7 @@ Public Class FRKVImport
                 dgdwg.DataSource = tDTDWGFiles
             End If
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FRKVImport), "Fehler bei der Ausgabe DWF" & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FRKVImport), "Fehler bei der Ausgabe DWF" & ex.Message, ex)
         End Try
     End Sub
 
@@ -625,7 +625,7 @@ Public Class FRKVImport
                 DirSearch(dir)
             Next dir
         Catch ex As Exception
-            ISH.LogHandler.LogError(GetType(FRKVImport), "Fehler beim Durchsuchen der Verzeichnisse", ex)
+            TORTERIO.LogHandler.LogError(GetType(FRKVImport), "Fehler beim Durchsuchen der Verzeichnisse", ex)
 
         End Try
     End Sub
@@ -634,8 +634,8 @@ Public Class FRKVImport
 #Region "Baumstruktur-Untersuchung"
     Private Sub SearchTreeNodes(ByVal node As TreeNode, ByVal dwfname As String, ByVal foundDwfs As List(Of String))
         For Each childNode As TreeNode In node.Nodes
-            If TypeOf childNode Is ISH.BLL.FmsTreeNodes.cFMSTreeNode Then
-                Dim tNode As ISH.BLL.FmsTreeNodes.cFMSTreeNode = DirectCast(childNode, ISH.BLL.FmsTreeNodes.cFMSTreeNode)
+            If TypeOf childNode Is TORTERIO.BLL.FmsTreeNodes.cFMSTreeNode Then
+                Dim tNode As TORTERIO.BLL.FmsTreeNodes.cFMSTreeNode = DirectCast(childNode, TORTERIO.BLL.FmsTreeNodes.cFMSTreeNode)
                 Dim tNodeDWF As String = tNode.DWFFile
                 If tNodeDWF.ToLower Like "*\" & dwfname.ToLower Then
                     foundDwfs.Add(tNodeDWF)
@@ -688,7 +688,7 @@ Public Class FRKVImport
                 Next
             End If
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FRKVImport), "Fehler " & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FRKVImport), "Fehler " & ex.Message, ex)
         End Try
 
     End Sub
@@ -722,7 +722,7 @@ Public Class FRKVImport
                 Next
             End If
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FRKVImport), "Fehler " & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FRKVImport), "Fehler " & ex.Message, ex)
         End Try
 
     End Sub
@@ -738,7 +738,7 @@ Public Class FRKVImport
                 Next
             End If
         Catch ex As Exception
-            ISH.LogHandler.ShowError(GetType(FRKVImport), "Fehler " & ex.Message, ex)
+            TORTERIO.LogHandler.ShowError(GetType(FRKVImport), "Fehler " & ex.Message, ex)
         End Try
 
     End Sub
