@@ -42,3 +42,37 @@ CREATE TABLE dbo.t_fm_modul_beschreibungen (
 
 -- Document categories with their folder.
 CREATE TABLE dbo.t_doc_cat (categoryid integer PRIMARY KEY, category varchar(255), catdir varchar(255));
+
+-- The platform's object tree (classid 2 property/project, 3 building, 4 floor) with the floors' DWF plans.
+CREATE TABLE dbo.fmsproject (id serial PRIMARY KEY, rkv_key varchar(50), name varchar(255), classid integer, dwf varchar(500));
+-- Properties and their buildings.
+CREATE TABLE dbo.t_liegenschaft (liegid varchar(6) PRIMARY KEY, name varchar(255), wirtschaftskoerper varchar(255));
+CREATE TABLE dbo.t_objekt (liegid varchar(6), objid varchar(3), name varchar(255), PRIMARY KEY (liegid, objid));
+-- The rooms of the room book.
+CREATE TABLE dbo.qrr_raum (
+    id serial PRIMARY KEY, rkv_id varchar(50), tuersnr varchar(50), raumbuchnummer varchar(50), nutzung varchar(255));
+
+-- The platform's persons and who is responsible for what (typ: Interfaces.Enumeratoren.VerantwortlichkeitsTypen).
+CREATE TABLE dbo.t_person (
+    pnr varchar(20) PRIMARY KEY, ident varchar(50), vnam varchar(255), fnam varchar(255), akgrk varchar(50),
+    atitk varchar(50), dstnrk varchar(50), dstnrzk varchar(50));
+CREATE TABLE dbo.t_verantwortlichkeit (id serial PRIMARY KEY, rkv_id varchar(50), typ integer, pnr varchar(20));
+
+-- The RKV plan items (schema rkv), reachable as RKV.X, RKV.dbo.X and plain X. Dates are yyyyMMdd text.
+CREATE TABLE rkv.t_items_area (
+    id serial PRIMARY KEY, dwg_name varchar(500), gewerk_id integer, rkv_id varchar(50), hid varchar(50),
+    layer varchar(255), start_date varchar(8), end_date varchar(8));
+CREATE TABLE rkv.t_items_line (LIKE rkv.t_items_area INCLUDING ALL);
+CREATE TABLE rkv.t_items_point (LIKE rkv.t_items_area INCLUDING ALL);
+CREATE TABLE rkv.t_items_drawing_ref (
+    id serial PRIMARY KEY, dwg_name varchar(500), dwf_name varchar(500), gewerk_id integer, rkv_id varchar(50),
+    hid varchar(50), start_date varchar(8), end_date varchar(8));
+CREATE TABLE rkv.t_items_geom (id integer, geom_type char(1), geom bytea, PRIMARY KEY (id, geom_type));
+CREATE VIEW dbo.t_items_area AS SELECT * FROM rkv.t_items_area;
+CREATE VIEW dbo.t_items_line AS SELECT * FROM rkv.t_items_line;
+CREATE VIEW dbo.t_items_point AS SELECT * FROM rkv.t_items_point;
+CREATE VIEW dbo.t_items_drawing_ref AS SELECT * FROM rkv.t_items_drawing_ref;
+CREATE VIEW dbo.t_items_geom AS SELECT * FROM rkv.t_items_geom;
+CREATE VIEW dbo.q_items_drawing_ref AS SELECT * FROM rkv.t_items_drawing_ref;
+-- The document proxy's index of drawings.
+CREATE TABLE torterio_dox.pidx (uid serial PRIMARY KEY, hid varchar(50));

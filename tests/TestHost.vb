@@ -10,7 +10,7 @@ Imports TORTERIO.XMLStructure
 ''' emptied database, and plays the user: clicks, answers message boxes, acts on windows that open.
 ''' </summary>
 Public Module TestHost
-    Public ReadOnly ConnectionString As String = "Host=localhost;Port=" & If(Environment.GetEnvironmentVariable("GARLAREN_PG_PORT"), "5432") & ";Database=rkv;Username=postgres"
+    Public ReadOnly ConnectionString As String = "Host=localhost;Port=" & If(Environment.GetEnvironmentVariable("PGPORT"), "5432") & ";Database=rkv;Username=postgres"
 
     Private s_Invoker As Control
     Private ReadOnly s_Answers As New Queue(Of DialogResult)
