@@ -76,3 +76,18 @@ CREATE VIEW dbo.t_items_geom AS SELECT * FROM rkv.t_items_geom;
 CREATE VIEW dbo.q_items_drawing_ref AS SELECT * FROM rkv.t_items_drawing_ref;
 -- The document proxy's index of drawings.
 CREATE TABLE torterio_dox.pidx (uid serial PRIMARY KEY, hid varchar(50));
+
+-- The document store's index and the documents' extra data; the *_geloescht tables keep moved-away
+-- rows in the same column order.
+CREATE TABLE dbo.ixdoc (
+    id serial PRIMARY KEY, objid integer, rkv varchar(50), rkvid varchar(50), name varchar(255), label varchar(255),
+    tooltip varchar(1000), path varchar(1000), ext varchar(20), type varchar(50), words varchar(1000),
+    categories varchar(255), uid integer, contextid integer, hid varchar(50),
+    cruid integer, crdat timestamp, chuid integer, chdat timestamp);
+CREATE TABLE dbo.ixdoc_geloescht (LIKE dbo.ixdoc);
+CREATE TABLE dbo.t_doc_ext (
+    categoryid integer, wid integer, rkv_id varchar(50), docid integer, bezeichnung varchar(255), az varchar(100),
+    datum_vertrag timestamp, datum_beginn timestamp, datum_ende timestamp, datum_erinnerung timestamp,
+    firmenid integer, schlagwoerter varchar(1000), laufzeitvon timestamp, laufzeitbis timestamp,
+    schlagwoerter2 varchar(1000));
+CREATE TABLE dbo.t_doc_ext_geloescht (LIKE dbo.t_doc_ext);
