@@ -91,3 +91,13 @@ CREATE TABLE dbo.t_doc_ext (
     firmenid integer, schlagwoerter varchar(1000), laufzeitvon timestamp, laufzeitbis timestamp,
     schlagwoerter2 varchar(1000));
 CREATE TABLE dbo.t_doc_ext_geloescht (LIKE dbo.t_doc_ext);
+
+-- Infoterminal rebuild: the rooms with their staff and departments that the info terminals show, and
+-- the staging table of staff per room that resource sqlFillInfo2 fills.
+CREATE TABLE dbo.t_infoterminal2 (
+    raum_id varchar(50), akgrk varchar(50), atitk varchar(50), vnam varchar(255), fnam varchar(255), pnr varchar(20),
+    liegobj varchar(50), abteilung_kurzbezeichnung varchar(255), abteilung_langbezeichnung varchar(500));
+CREATE TABLE dbo.t_infoterminal (
+    raum_id varchar(50), tuersnr varchar(50), raumbuchnummer varchar(50), akgrk varchar(50), atitk varchar(50),
+    vnam varchar(255), fnam varchar(255), pnr varchar(20), liegobj varchar(50), abteilung_kurzbezeichnung varchar(255),
+    abteilung_langbezeichnung varchar(500), raumnutzung varchar(255));
