@@ -91,3 +91,14 @@ CREATE TABLE dbo.t_doc_ext (
     firmenid integer, schlagwoerter varchar(1000), laufzeitvon timestamp, laufzeitbis timestamp,
     schlagwoerter2 varchar(1000));
 CREATE TABLE dbo.t_doc_ext_geloescht (LIKE dbo.t_doc_ext);
+
+-- The platform's process events and the elevators that send them (the elevator process report).
+CREATE TABLE dbo.t_pm_evroot (
+    id serial PRIMARY KEY, eventsenderid integer, bereich varchar(255), statusnum integer, beschreibung varchar(1000));
+CREATE TABLE dbo.t_aufzug (auto_id serial PRIMARY KEY, lift_id varchar(50), lieg_id varchar(6), art varchar(255));
+-- The platform's log with its logins (uid holds the user id coded with utc_bin and the time), its users, the
+-- links user to group (xid 1) and group to security policy (xid 9), and the policies (the login evaluation).
+CREATE TABLE dbo.t_fm_log (date timestamp, uid bigint, utc_bin bigint, msg varchar(255), app_name varchar(50));
+CREATE TABLE dbo.ixuser (id integer PRIMARY KEY, name varchar(255));
+CREATE TABLE dbo.ixxtab (xid integer, id1 integer, id2 integer);
+CREATE TABLE dbo.t_rkvvsecpolicy (id integer PRIMARY KEY, allowread integer, allowwrite integer);

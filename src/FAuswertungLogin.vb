@@ -166,7 +166,7 @@ Public Class FAuswertungLogin
                         Else
                             gef.Add(i, 1)
                             If chkShowRechte.Checked = True Then
-                                ri.Add(i, 1)
+                                ri.Add(i, iriCnt)
                             End If
                         End If
 

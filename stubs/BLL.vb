@@ -72,10 +72,20 @@ Namespace TORTERIO.BLL
         End Sub
 
         Public Shared Sub AddImageColumnToDG(dg As DataGridView, name As String, image As Image, width As Integer, toolTip As String)
-            Dim col As New DataGridViewImageColumn With {.Image = image, .ToolTipText = toolTip}
+            Dim col As New DataGridViewImageColumn With {.Image = image, .ToolTipText = toolTip, .CellTemplate = New ImageCell}
             col.DefaultCellStyle.NullValue = image
             AddColumn(dg, col, name, "", "", width, DataGridViewAutoSizeColumnsMode.None, True, True)
         End Sub
+
+        ''' <summary>An image cell whose formatted value without a value is its column's image, as in .NET (Mono gives Nothing).</summary>
+        Private Class ImageCell
+            Inherits DataGridViewImageCell
+
+            Protected Overrides Function GetFormattedValue(value As Object, rowIndex As Integer, ByRef cellStyle As DataGridViewCellStyle, valueTypeConverter As ComponentModel.TypeConverter, formattedValueTypeConverter As ComponentModel.TypeConverter, context As DataGridViewDataErrorContexts) As Object
+                If value Is Nothing OrElse IsDBNull(value) Then Return DirectCast(OwningColumn, DataGridViewImageColumn).Image
+                Return MyBase.GetFormattedValue(value, rowIndex, cellStyle, valueTypeConverter, formattedValueTypeConverter, context)
+            End Function
+        End Class
 
         Private Shared Sub AddColumn(dg As DataGridView, col As DataGridViewColumn, name As String, header As String, dataPropertyName As String, width As Integer, autoSizeMode As DataGridViewAutoSizeColumnsMode, [readOnly] As Boolean, visible As Boolean)
             col.Name = name
