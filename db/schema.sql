@@ -91,3 +91,15 @@ CREATE TABLE dbo.t_doc_ext (
     firmenid integer, schlagwoerter varchar(1000), laufzeitvon timestamp, laufzeitbis timestamp,
     schlagwoerter2 varchar(1000));
 CREATE TABLE dbo.t_doc_ext_geloescht (LIKE dbo.t_doc_ext);
+
+-- The module tables whose room references the missing-room-assignment check (FFehlendeRaumzuweisung) reads:
+-- detail occupancy rooms, cleaning, art and book inventory, rental area assignment ([KEY] is the room),
+-- energy areas, the air spaces of the room book, and the buildings' short name (obj.BEZ).
+CREATE TABLE dbo.t_fm_belegpers_raum (id serial PRIMARY KEY, version_id integer, raumnr varchar(50), raumtyp varchar(50), rkv_id varchar(50), cruid integer, crdat timestamp, chuid integer, chdat timestamp);
+CREATE TABLE dbo.t_fm_reinigung (id serial PRIMARY KEY, vers_id integer, rkv_id varchar(50), gewerk_id integer, reinkat_id integer, raum_rein_int numeric(9,2), raum_rein_int_einheit varchar(50), raum_rein_intn numeric(9,2), raum_rein_intn_einheit varchar(50), raum_rein_intn_dauer numeric(9,2), raum_rein_intn_dauereinheit varchar(50), raum_rein_intn_beschreibung varchar(1000), raum_rein_aufschlag numeric(9,2), reinber_id integer, cruid integer, crdat timestamp, chuid integer, chdat timestamp);
+CREATE TABLE dbo.t_ku_inventar (id serial PRIMARY KEY, rkv_id varchar(50), bezeichnung varchar(255));
+CREATE TABLE dbo.t_miet_areal_zuw (id serial PRIMARY KEY, key varchar(50), gewerk_id integer);
+CREATE TABLE dbo.t_em_energieflaechen (id serial PRIMARY KEY, rkv_id varchar(50), flaeche numeric(12,2));
+CREATE TABLE dbo.qrr_luftraum (id serial PRIMARY KEY, rkv_id varchar(50));
+CREATE TABLE dbo.t_bu_inventar (id serial PRIMARY KEY, rkv_id varchar(50), titel varchar(255));
+ALTER TABLE dbo.t_objekt ADD COLUMN bez varchar(255);

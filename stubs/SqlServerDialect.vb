@@ -9,7 +9,8 @@ Namespace TORTERIO.XMLStructure
     Public Module SqlServerDialect
 
         ''' <summary>
-        ''' Rewrites [name] to name, LIKE to ILIKE (SQL Server compares case-insensitively),
+        ''' Rewrites [name] to name, LIKE to ILIKE (SQL Server compares case-insensitively; a
+        ''' pattern literal's backslashes are doubled, SQL Server's LIKE escapes nothing),
         ''' datename(ss|second|minute, x) to the whole number, convert(nvarchar, x) to a cast and
         ''' convert(datetime, 'dd/mm/yyyy ...', 103) to to_timestamp. String literals are kept.
         ''' </summary>
@@ -40,6 +41,17 @@ Namespace TORTERIO.XMLStructure
                     End If
                     If word.Equals("like", StringComparison.OrdinalIgnoreCase) Then
                         sb.Append("ILIKE")
+                        ' SQL Server's LIKE has no escape character; PostgreSQL's is the backslash, so
+                        ' the backslashes of a pattern literal are doubled to stay plain characters.
+                        Dim k As Integer = j
+                        While k < sql.Length AndAlso Char.IsWhiteSpace(sql(k))
+                            k += 1
+                        End While
+                        If k < sql.Length AndAlso sql(k) = "'"c Then
+                            Dim e As Integer = LiteralEnd(sql, k)
+                            sb.Append(sql, j, k - j).Append(sql.Substring(k, e - k).Replace("\", "\\"))
+                            j = e
+                        End If
                     ElseIf args IsNot Nothing AndAlso word.Equals("datename", StringComparison.OrdinalIgnoreCase) Then
                         Dim part As String = args(0).Trim.ToLowerInvariant
                         If part = "ss" OrElse part = "s" Then part = "second"

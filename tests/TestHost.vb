@@ -38,6 +38,8 @@ Public Module TestHost
                                  Next
                              End Try
                          End Sub)
+        If s_ActionFailure IsNot Nothing Then failure = s_ActionFailure ' what went wrong in a window comes first
+        s_ActionFailure = Nothing
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
@@ -71,6 +73,7 @@ Public Module TestHost
     End Sub
 
     Private s_Busy As Boolean
+    Private s_ActionFailure As Exception
     Private Sub OnTick(sender As Object, e As EventArgs)
         If s_Busy Then Exit Sub
         s_Busy = True
@@ -83,8 +86,15 @@ Public Module TestHost
                 ElseIf s_OnOpen.ContainsKey(f.Name) AndAlso f.Visible Then
                     Dim action = s_OnOpen(f.Name)
                     s_OnOpen.Remove(f.Name)
-                    action(f)
-                    f.Close()
+                    ' Run outside this tick: Mono doesn't tick a timer again while its tick runs.
+                    s_Invoker.BeginInvoke(Sub()
+                                              Try
+                                                  action(f)
+                                              Catch ex As Exception
+                                                  s_ActionFailure = ex
+                                              End Try
+                                              f.Close()
+                                          End Sub)
                 End If
             Next
         Finally
