@@ -126,7 +126,7 @@ End Namespace
 
 Namespace TORTERIO.RKVView.CommonUIControls.Tools
     Public Class DataGridViewServiceProvider
-        ''' <summary>Makes the grid one that Fill serves: its rows are read only but for check box columns.</summary>
+        ''' <summary>Makes the grid one that Fill serves: the user adds and deletes no rows.</summary>
         Public Shared Sub Register(dg As DataGridView)
             dg.AllowUserToAddRows = False
             dg.AllowUserToDeleteRows = False
