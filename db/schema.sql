@@ -91,3 +91,9 @@ CREATE TABLE dbo.t_doc_ext (
     firmenid integer, schlagwoerter varchar(1000), laufzeitvon timestamp, laufzeitbis timestamp,
     schlagwoerter2 varchar(1000));
 CREATE TABLE dbo.t_doc_ext_geloescht (LIKE dbo.t_doc_ext);
+
+-- Project plan to stock (FProjekt2Bestand, DBLayer): the detail occupancy's rooms, the cleaning rows
+-- and the parking types.
+CREATE TABLE dbo.t_fm_belegpers_raum (id serial PRIMARY KEY, version_id integer, raumnr varchar(50), raumtyp varchar(50), rkv_id varchar(50), cruid integer, crdat timestamp, chuid integer, chdat timestamp);
+CREATE TABLE dbo.t_fm_reinigung (id serial PRIMARY KEY, vers_id integer, rkv_id varchar(50), gewerk_id integer, reinkat_id integer, raum_rein_int numeric(9,2), raum_rein_int_einheit varchar(50), raum_rein_intn numeric(9,2), raum_rein_intn_einheit varchar(50), raum_rein_intn_dauer numeric(9,2), raum_rein_intn_dauereinheit varchar(50), raum_rein_intn_beschreibung varchar(1000), raum_rein_aufschlag numeric(9,2), reinber_id integer, cruid integer, crdat timestamp, chuid integer, chdat timestamp);
+CREATE TABLE dbo.t_fm_parkplatztyp (id serial PRIMARY KEY, bez varchar(255), rkv_id varchar(50));

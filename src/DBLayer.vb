@@ -424,11 +424,11 @@ Public Class DBLayer
             Next
 
             ' The returned value is computed after the copies, from the highest id across all
-            ' projects, plus one.
+            ' projects: the id of the department just copied.
             query = "select max(id) as maxid from t_fm_abteilung"
             dtTmp = ds.RunQuery(query)
 
-            Return dtTmp.Rows(0)("Maxid") + 1
+            Return dtTmp.Rows(0)("Maxid")
         Catch ex As Exception
             LogError(GetType(DBLayer), "Fehler", ex)
         End Try

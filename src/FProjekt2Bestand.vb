@@ -93,7 +93,7 @@ Public Class FProjekt2Bestand
             cmbLiegenschaft.ValueMember = "LIEGID"
             cmbLiegenschaft.DisplayMember = "NAME"
 
-            TORTERIO.BLL.FMCommon.InsertLeerzeileToDatatable(dtTmp, "LiegID", "Wirtschaftskoerper", "Bitte wählen")
+            TORTERIO.BLL.FMCommon.InsertLeerzeileToDatatable(dtTmp, "LiegID", "NAME", "Bitte wählen")
 
             cmbLiegenschaft.DataSource = dtTmp
         Catch ex As Exception
@@ -346,7 +346,7 @@ Public Class FProjekt2Bestand
                                 End If
                             End If
                         End If
-                        DBLayer.UpdateParkplatztyp(m_ds, drp.Cells("colNachVers").Value, RKVID)
+                        DBLayer.UpdateParkplatztyp(m_ds, cmbProjektsplaene.SelectedValue, RKVID)
                     End If
                 Next
 

@@ -83,8 +83,11 @@ Public Module TestHost
                 ElseIf s_OnOpen.ContainsKey(f.Name) AndAlso f.Visible Then
                     Dim action = s_OnOpen(f.Name)
                     s_OnOpen.Remove(f.Name)
-                    action(f)
-                    f.Close()
+                    ' Run outside the timer's tick, so the action's own dialogs get answered.
+                    f.BeginInvoke(Sub()
+                                      action(f)
+                                      f.Close()
+                                  End Sub)
                 End If
             Next
         Finally
