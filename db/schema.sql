@@ -124,3 +124,7 @@ CREATE TABLE dbo.t_em_energieflaechen (id serial PRIMARY KEY, rkv_id varchar(50)
 CREATE TABLE dbo.qrr_luftraum (id serial PRIMARY KEY, rkv_id varchar(50));
 CREATE TABLE dbo.t_bu_inventar (id serial PRIMARY KEY, rkv_id varchar(50), titel varchar(255));
 ALTER TABLE dbo.t_objekt ADD COLUMN bez varchar(255);
+
+-- Project plan to stock (FProjekt2Bestand, DBLayer): the parking types (the detail occupancy's
+-- rooms and the cleaning rows are above).
+CREATE TABLE dbo.t_fm_parkplatztyp (id serial PRIMARY KEY, bez varchar(255), rkv_id varchar(50));
