@@ -47,7 +47,7 @@ CREATE TABLE dbo.t_doc_cat (categoryid integer PRIMARY KEY, category varchar(255
 CREATE TABLE dbo.fmsproject (id serial PRIMARY KEY, rkv_key varchar(50), name varchar(255), classid integer, dwf varchar(500));
 -- Properties and their buildings.
 CREATE TABLE dbo.t_liegenschaft (liegid varchar(6) PRIMARY KEY, name varchar(255), wirtschaftskoerper varchar(255));
-CREATE TABLE dbo.t_objekt (liegid varchar(6), objid varchar(3), name varchar(255), PRIMARY KEY (liegid, objid));
+CREATE TABLE dbo.t_objekt (liegid varchar(6), objid varchar(3), name varchar(255), bez varchar(255), PRIMARY KEY (liegid, objid));
 -- The rooms of the room book.
 CREATE TABLE dbo.qrr_raum (
     id serial PRIMARY KEY, rkv_id varchar(50), tuersnr varchar(50), raumbuchnummer varchar(50), nutzung varchar(255));
@@ -115,7 +115,7 @@ CREATE TABLE dbo.t_rkvvsecpolicy (id integer PRIMARY KEY, allowread integer, all
 
 -- The module tables whose room references the missing-room-assignment check (FFehlendeRaumzuweisung) reads:
 -- detail occupancy rooms, cleaning, art and book inventory, rental area assignment ([KEY] is the room),
--- energy areas, the air spaces of the room book, and the buildings' short name (obj.BEZ).
+-- energy areas and the air spaces of the room book.
 CREATE TABLE dbo.t_fm_belegpers_raum (id serial PRIMARY KEY, version_id integer, raumnr varchar(50), raumtyp varchar(50), rkv_id varchar(50), cruid integer, crdat timestamp, chuid integer, chdat timestamp);
 CREATE TABLE dbo.t_fm_reinigung (id serial PRIMARY KEY, vers_id integer, rkv_id varchar(50), gewerk_id integer, reinkat_id integer, raum_rein_int numeric(9,2), raum_rein_int_einheit varchar(50), raum_rein_intn numeric(9,2), raum_rein_intn_einheit varchar(50), raum_rein_intn_dauer numeric(9,2), raum_rein_intn_dauereinheit varchar(50), raum_rein_intn_beschreibung varchar(1000), raum_rein_aufschlag numeric(9,2), reinber_id integer, cruid integer, crdat timestamp, chuid integer, chdat timestamp);
 CREATE TABLE dbo.t_ku_inventar (id serial PRIMARY KEY, rkv_id varchar(50), bezeichnung varchar(255));
@@ -123,7 +123,6 @@ CREATE TABLE dbo.t_miet_areal_zuw (id serial PRIMARY KEY, key varchar(50), gewer
 CREATE TABLE dbo.t_em_energieflaechen (id serial PRIMARY KEY, rkv_id varchar(50), flaeche numeric(12,2));
 CREATE TABLE dbo.qrr_luftraum (id serial PRIMARY KEY, rkv_id varchar(50));
 CREATE TABLE dbo.t_bu_inventar (id serial PRIMARY KEY, rkv_id varchar(50), titel varchar(255));
-ALTER TABLE dbo.t_objekt ADD COLUMN bez varchar(255);
 
 -- Project plan to stock (FProjekt2Bestand, DBLayer): the parking types (the detail occupancy's
 -- rooms and the cleaning rows are above).
