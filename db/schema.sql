@@ -91,3 +91,26 @@ CREATE TABLE dbo.t_doc_ext (
     firmenid integer, schlagwoerter varchar(1000), laufzeitvon timestamp, laufzeitbis timestamp,
     schlagwoerter2 varchar(1000));
 CREATE TABLE dbo.t_doc_ext_geloescht (LIKE dbo.t_doc_ext);
+
+-- RKV import (FRKVImport): the exported geometries name their drawing and trade like the other RKV items.
+ALTER TABLE rkv.t_items_geom ADD COLUMN dwg_name varchar(500), ADD COLUMN gewerk_id integer;
+CREATE OR REPLACE VIEW dbo.t_items_geom AS SELECT * FROM rkv.t_items_geom;
+
+-- Material import (bRKVMaterialImport): the imported material slip bookings, and the accounting entries
+-- that dbo.spImportAccountEntries takes them into (once per document number, position and booking date).
+CREATE TABLE dbo.t_pvadw_rkv_accounting (
+    id serial PRIMARY KEY, bktxt varchar(50), belnr varchar(50), buch_dat timestamp, pos_nr varchar(20), bwa varchar(20),
+    mat_nr varchar(50), sgtxt varchar(255), empf varchar(255), kostl varchar(50), menge numeric(18,3),
+    menge_eh varchar(20), wrbtr numeric(18,2));
+CREATE TABLE dbo.t_pvadw_accounting (
+    id serial PRIMARY KEY, atv_nr varchar(50), beleg_nr varchar(50), buch_dat timestamp, pos_nr varchar(20), bwa varchar(20),
+    mat_nr varchar(50), text varchar(255), empf varchar(255), kosten_id varchar(50), menge numeric(18,3),
+    menge_eh varchar(20), betrag numeric(18,2));
+CREATE PROCEDURE dbo.spimportaccountentries() LANGUAGE sql AS $$
+    INSERT INTO dbo.t_pvadw_accounting (atv_nr, beleg_nr, buch_dat, pos_nr, bwa, mat_nr, text, empf, kosten_id, menge, menge_eh, betrag)
+    SELECT r.bktxt, r.belnr, r.buch_dat, r.pos_nr, r.bwa, r.mat_nr, r.sgtxt, r.empf, r.kostl, r.menge, r.menge_eh, r.wrbtr
+    FROM dbo.t_pvadw_rkv_accounting r
+    WHERE NOT EXISTS (SELECT 1 FROM dbo.t_pvadw_accounting a
+                      WHERE a.beleg_nr = r.belnr AND a.pos_nr = r.pos_nr AND a.buch_dat = r.buch_dat)
+    ORDER BY r.id;
+$$;

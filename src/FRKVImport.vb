@@ -147,7 +147,7 @@ Public Class FRKVImport
                     Dim srcDWGPath As String = Path.Combine(m_TempFolder, "dwg\")
                     srcDWGPath = srcDWGPath & tFilenamedwg
                     If File.Exists(srcDWGPath) Then
-                        Dim tDest As String = dg.Cells("colZiel").Value & dg.Cells("colDwgname").Value.ToString
+                        Dim tDest As String = dg.Cells("colZiel").Value & "\" & dg.Cells("colDwgname").Value.ToString
                         If File.Exists(tDest) Then
                             File.Delete(tDest)
                         End If
@@ -164,7 +164,7 @@ Public Class FRKVImport
                     'wenn die Checkbox True dann den Vorschlagspfad, sonst den Zielpfad
                     If Not IsDBNull(dg.Cells("colChk").Value) AndAlso dg.Cells("colChk").Value Then
                         Dim Dwgnam() As String = dg.Cells("coldwgname").Value.ToString().Split("\")
-                        dicDWGs.Add(Dwgnam(Dwgnam.Length() - 1), dg.Cells("colZielVorschlag").Value)
+                        dicDWGs.Add(Dwgnam(Dwgnam.Length() - 1), Path.GetDirectoryName(dg.Cells("colZielVorschlag").Value))
                     ElseIf Not IsDBNull(dg.Cells("colZiel").Value) Then
                         Dim Dwgnam() As String = dg.Cells("coldwgname").Value.ToString().Split("\")
                         dicDWGs.Add(Dwgnam(Dwgnam.Length() - 1), dg.Cells("colZiel").Value)

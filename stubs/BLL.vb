@@ -115,7 +115,7 @@ Namespace TORTERIO.BLL
 
         ''' <summary>Shows a long message in a window of its own.</summary>
         Public Shared Sub ShowMeldungsFenster(text As String, width As Integer, height As Integer, title As String)
-            Using frm As New Form With {.Text = title, .Width = width, .Height = height, .StartPosition = FormStartPosition.CenterParent}
+            Using frm As New Form With {.Name = "FMeldungsFenster", .Text = title, .Width = width, .Height = height, .StartPosition = FormStartPosition.CenterParent}
                 frm.Controls.Add(New TextBox With {.Multiline = True, .ReadOnly = True, .ScrollBars = ScrollBars.Both, .Dock = DockStyle.Fill, .Text = text})
                 frm.ShowDialog()
             End Using

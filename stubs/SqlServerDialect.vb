@@ -1,6 +1,6 @@
 ' Stand-in part of the SQL Server dialect support: the plug-in's T-SQL stays as written, and what
 ' PostgreSQL syntax can't take is rewritten here before a command runs. The functions and operators
-' PostgreSQL can be taught (len, isnull, getdate, charindex, text +) are in sqlserver-compat.sql.
+' PostgreSQL can be taught (len, isnull, getdate, charindex, text +, T-SQL LIKE) are in sqlserver-compat.sql.
 Imports System.Text
 Imports Npgsql
 
@@ -9,7 +9,7 @@ Namespace TORTERIO.XMLStructure
     Public Module SqlServerDialect
 
         ''' <summary>
-        ''' Rewrites [name] to name, LIKE to ILIKE (SQL Server compares case-insensitively),
+        ''' Rewrites [name] to name, LIKE to ~~~ (ILIKE with no escape character, as SQL Server compares),
         ''' datename(ss|second|minute, x) to the whole number, convert(nvarchar, x) to a cast and
         ''' convert(datetime, 'dd/mm/yyyy ...', 103) to to_timestamp. String literals are kept.
         ''' </summary>
@@ -39,7 +39,7 @@ Namespace TORTERIO.XMLStructure
                         args = Arguments(sql, j, callEnd)
                     End If
                     If word.Equals("like", StringComparison.OrdinalIgnoreCase) Then
-                        sb.Append("ILIKE")
+                        sb.Append("~~~")
                     ElseIf args IsNot Nothing AndAlso word.Equals("datename", StringComparison.OrdinalIgnoreCase) Then
                         Dim part As String = args(0).Trim.ToLowerInvariant
                         If part = "ss" OrElse part = "s" Then part = "second"

@@ -16,3 +16,11 @@ DO $$ BEGIN
     CREATE OPERATOR public.+ (leftarg = text, rightarg = text, function = textcat);
 EXCEPTION WHEN duplicate_function THEN NULL;
 END $$;
+-- T-SQL LIKE compares case-insensitively and knows no escape character: a backslash in the pattern is
+-- itself. The data source's rewrite turns LIKE into this operator.
+CREATE OR REPLACE FUNCTION public.tsql_like(text, text) RETURNS boolean
+    LANGUAGE sql IMMUTABLE AS 'SELECT $1 ILIKE $2 ESCAPE ''''';
+DO $$ BEGIN
+    CREATE OPERATOR public.~~~ (leftarg = text, rightarg = text, function = public.tsql_like);
+EXCEPTION WHEN duplicate_function THEN NULL;
+END $$;

@@ -15,6 +15,7 @@ Public Module TestHost
     Private s_Invoker As Control
     Private ReadOnly s_Answers As New Queue(Of DialogResult)
     Private ReadOnly s_OnOpen As New Dictionary(Of String, Action(Of Form))
+    Private ReadOnly s_Paths As New Queue(Of String)
     ''' <summary>The texts of the message boxes answered so far in this test.</summary>
     Public ReadOnly Messages As New List(Of String)
 
@@ -24,6 +25,7 @@ Public Module TestHost
         SyncLock s_Answers
             s_Answers.Clear()
             s_OnOpen.Clear()
+            s_Paths.Clear()
             Messages.Clear()
         End SyncLock
         Dim failure As Exception = Nothing
@@ -70,21 +72,45 @@ Public Module TestHost
         s_OnOpen(name) = action
     End Sub
 
+    ''' <summary>Answers the next file or folder dialogs, in order, with the given paths.</summary>
+    Public Sub Choose(ParamArray paths As String())
+        For Each p In paths
+            s_Paths.Enqueue(p)
+        Next
+    End Sub
+
     Private s_Busy As Boolean
     Private Sub OnTick(sender As Object, e As EventArgs)
         If s_Busy Then Exit Sub
         s_Busy = True
         Try
             For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                If f.GetType.Name.Contains("MessageBox") Then
+                If f.GetType.Name.Contains("MessageBox") AndAlso f.Visible Then
                     Dim text = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(f)
                     Messages.Add(CStr(text))
                     f.DialogResult = If(s_Answers.Count > 0, s_Answers.Dequeue, DialogResult.OK)
                 ElseIf s_OnOpen.ContainsKey(f.Name) AndAlso f.Visible Then
                     Dim action = s_OnOpen(f.Name)
                     s_OnOpen.Remove(f.Name)
-                    action(f)
+                    ' Dialogs that the action opens get answered too, by a timer of their own (a timer's tick
+                    ' doesn't come again while it runs).
+                    s_Busy = False
+                    Using nested As New System.Windows.Forms.Timer With {.Interval = 50, .Enabled = True}
+                        AddHandler nested.Tick, AddressOf OnTick
+                        action(f)
+                    End Using
                     f.Close()
+                ElseIf f.GetType.Name = "DialogForm" AndAlso f.Visible AndAlso s_Paths.Count > 0 Then
+                    ' Mono's common dialogs are forms of their own; the dialog is the form's owner.
+                    Dim dialog = f.GetType.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)
+                    If TypeOf dialog Is FolderBrowserDialog Then
+                        DirectCast(dialog, FolderBrowserDialog).SelectedPath = s_Paths.Dequeue
+                        f.DialogResult = DialogResult.OK
+                    Else
+                        Dim fields = Function(n As String) GetType(FileDialog).GetField(n, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog)
+                        DirectCast(fields("fileNameComboBox"), ComboBox).Text = s_Paths.Dequeue
+                        DirectCast(fields("openSaveButton"), Button).PerformClick()
+                    End If
                 End If
             Next
         Finally
