@@ -67,7 +67,8 @@ CREATE TABLE rkv.t_items_point (LIKE rkv.t_items_area INCLUDING ALL);
 CREATE TABLE rkv.t_items_drawing_ref (
     id serial PRIMARY KEY, dwg_name varchar(500), dwf_name varchar(500), gewerk_id integer, rkv_id varchar(50),
     hid varchar(50), start_date varchar(8), end_date varchar(8));
-CREATE TABLE rkv.t_items_geom (id integer, geom_type char(1), geom bytea, PRIMARY KEY (id, geom_type));
+CREATE TABLE rkv.t_items_geom (
+    id integer, geom_type char(1), geom bytea, dwg_name varchar(500), gewerk_id integer, PRIMARY KEY (id, geom_type));
 CREATE VIEW dbo.t_items_area AS SELECT * FROM rkv.t_items_area;
 CREATE VIEW dbo.t_items_line AS SELECT * FROM rkv.t_items_line;
 CREATE VIEW dbo.t_items_point AS SELECT * FROM rkv.t_items_point;
@@ -127,3 +128,22 @@ CREATE TABLE dbo.t_bu_inventar (id serial PRIMARY KEY, rkv_id varchar(50), titel
 -- Project plan to stock (FProjekt2Bestand, DBLayer): the parking types (the detail occupancy's
 -- rooms and the cleaning rows are above).
 CREATE TABLE dbo.t_fm_parkplatztyp (id serial PRIMARY KEY, bez varchar(255), rkv_id varchar(50));
+
+-- Material import (bRKVMaterialImport): the imported material slip bookings, and the accounting entries
+-- that dbo.spImportAccountEntries takes them into (once per document number, position and booking date).
+CREATE TABLE dbo.t_pvadw_rkv_accounting (
+    id serial PRIMARY KEY, bktxt varchar(50), belnr varchar(50), buch_dat timestamp, pos_nr varchar(20), bwa varchar(20),
+    mat_nr varchar(50), sgtxt varchar(255), empf varchar(255), kostl varchar(50), menge numeric(18,3),
+    menge_eh varchar(20), wrbtr numeric(18,2));
+CREATE TABLE dbo.t_pvadw_accounting (
+    id serial PRIMARY KEY, atv_nr varchar(50), beleg_nr varchar(50), buch_dat timestamp, pos_nr varchar(20), bwa varchar(20),
+    mat_nr varchar(50), text varchar(255), empf varchar(255), kosten_id varchar(50), menge numeric(18,3),
+    menge_eh varchar(20), betrag numeric(18,2));
+CREATE PROCEDURE dbo.spimportaccountentries() LANGUAGE sql AS $$
+    INSERT INTO dbo.t_pvadw_accounting (atv_nr, beleg_nr, buch_dat, pos_nr, bwa, mat_nr, text, empf, kosten_id, menge, menge_eh, betrag)
+    SELECT r.bktxt, r.belnr, r.buch_dat, r.pos_nr, r.bwa, r.mat_nr, r.sgtxt, r.empf, r.kostl, r.menge, r.menge_eh, r.wrbtr
+    FROM dbo.t_pvadw_rkv_accounting r
+    WHERE NOT EXISTS (SELECT 1 FROM dbo.t_pvadw_accounting a
+                      WHERE a.beleg_nr = r.belnr AND a.pos_nr = r.pos_nr AND a.buch_dat = r.buch_dat)
+    ORDER BY r.id;
+$$;
