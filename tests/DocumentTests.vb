@@ -151,7 +151,7 @@ Public Class DocumentTests
                 Dim dg = Find(Of DataGridView)(f, "dgStammdaten")
 
                 For Each attempt In {1, 2}
-                    AnswerFolder(root)
+                    Choose(root)
                     Click(Find(Of Button)(f, "cmdAuswahl"))
                     Assert.Equal(root, Find(Of TextBox)(f, "tbOrdner").Text)
                     Assert.Equal({$"{root}/s1 a dwg", $"{root}/s1 b pdf", $"{root}/s1/s2 c dwg"},

@@ -101,7 +101,7 @@ Public Class ExcelReportTests
                                            Sub(f)
                                                Find(Of DateTimePicker)(f, "dtpVon").Value = New Date(2023, 3, 1)
                                                Find(Of DateTimePicker)(f, "dtpBis").Value = New Date(2023, 3, 31)
-                                               AnswerFolder(folder)
+                                               Choose(folder)
                                                Answer(answers)
                                                Click(Find(Of Button)(f, "btn_Excel_Auswertung"))
                                            End Sub)
@@ -172,39 +172,8 @@ Public Module ReportDialogs
 
     ''' <summary>Clicks the button and, once the window named formName shows, acts on it and closes it.</summary>
     Public Sub ClickWith(button As Button, formName As String, action As Action(Of Form))
-        Dim failure As Exception = Nothing
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               Dim f = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Name = formName AndAlso x.Visible)
-                               If f Is Nothing Then Return
-                               t.Stop()
-                               Try
-                                   action(f)
-                               Catch ex As Exception
-                                   failure = ex
-                               End Try
-                               f.Close()
-                           End Sub
-        t.Start()
+        OnOpen(formName, action)
         Click(button)
-        t.Dispose()
-        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
-    End Sub
-
-    ''' <summary>Answers the next folder dialog with folder and OK.</summary>
-    Public Sub AnswerFolder(folder As String)
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                                   Dim dlg = TryCast(f.GetType.GetField("owner", BindingFlags.NonPublic Or BindingFlags.Instance)?.GetValue(f), FolderBrowserDialog)
-                                   If dlg IsNot Nothing AndAlso f.Visible Then
-                                       t.Dispose()
-                                       dlg.SelectedPath = folder
-                                       f.DialogResult = DialogResult.OK
-                                   End If
-                               Next
-                           End Sub
-        t.Start()
     End Sub
 
     ''' <summary>Raises the key on the control as the keyboard does when it has the focus.</summary>
