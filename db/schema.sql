@@ -74,7 +74,8 @@ CREATE VIEW dbo.t_items_line AS SELECT * FROM rkv.t_items_line;
 CREATE VIEW dbo.t_items_point AS SELECT * FROM rkv.t_items_point;
 CREATE VIEW dbo.t_items_drawing_ref AS SELECT * FROM rkv.t_items_drawing_ref;
 CREATE VIEW dbo.t_items_geom AS SELECT * FROM rkv.t_items_geom;
-CREATE VIEW dbo.q_items_drawing_ref AS SELECT * FROM rkv.t_items_drawing_ref;
+-- The current drawing references.
+CREATE VIEW dbo.q_items_drawing_ref AS SELECT * FROM rkv.t_items_drawing_ref WHERE coalesce(end_date, '') = '';
 -- The document proxy's index of drawings.
 CREATE TABLE torterio_dox.pidx (uid serial PRIMARY KEY, hid varchar(50));
 

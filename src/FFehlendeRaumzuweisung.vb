@@ -227,9 +227,8 @@ Public Class FFehlendeRaumzuweisung
                 sqlStr &= "left join T_LIEGENSCHAFT lieg on left(energie.RKV_ID,6) = lieg.LIEGID" & vbNewLine
                 sqlStr &= "left join T_OBJEKT obj on LEFT(energie.RKV_ID,6) = obj.LIEGID and obj.OBJID = SUBSTRING(energie.RKV_ID,8,3)" & vbNewLine
                 sqlStr &= "left join fmsProject proj on SUBSTRING(energie.rkv_id,0,15) = proj.RKV_KEY" & vbNewLine
-                ' A row is listed when its ID is missing from either QRR_RAUM or QRR_LUFTRAUM, not
-                ' only when it is missing from both.
-                sqlStr &= "where QRR_RAUM.RKV_ID is null or qrr_luftraum.rkv_id is null" & vbNewLine
+                ' A row is listed when its ID is missing from both QRR_RAUM and QRR_LUFTRAUM.
+                sqlStr &= "where QRR_RAUM.RKV_ID is null and qrr_luftraum.rkv_id is null" & vbNewLine
 
             ElseIf cmbBereiche.SelectedValue = "13" Then 'Büchermanagement
                 sqlStr = "select distinct buch.RKV_ID,QRR_RAUM.RKV_ID as RKV_IDQRR_Raum,'13' as ber_id,'Büchermanagement' as Bereich,'t_bu_inventar' as tabelle" & vbNewLine

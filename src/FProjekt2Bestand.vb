@@ -273,8 +273,8 @@ Public Class FProjekt2Bestand
                 End If
             End If
             If chkDetail.Checked Then
-                Dim versionNach As Integer = -1
                 For Each dr As DataGridViewRow In dgBeleg.Rows
+                    Dim versionNach As Integer = -1
                     ' An unchecked cell can hold Nothing. VB compares that as False, so the row is
                     ' skipped.
                     If dr.Cells("colChk").Value = True Then

@@ -34,6 +34,8 @@ Public Class ExcelReportTests
                 Next
                 Login(2, New Date(2023, 3, 2, 23, 59, 59), "RKV-View")
                 Login(2, New Date(2023, 3, 3), "Ticketing")
+                Login(2, New Date(2023, 3, 31, 10, 0, 0), "RKV-View")
+                Login(4, New Date(2023, 4, 1), "RKV-View")
                 Login(4, New Date(2023, 4, 2), "RKV-View")
                 Login(5, New Date(2023, 3, 2), "RKV-View", "logout")
                 Dim frm = StartPlugIn()
@@ -46,7 +48,8 @@ Public Class ExcelReportTests
                 Dim sheets = ExcelSheets(Sub() ClickWith(cmdReportLogin, "FAuswertungLogin", Sub(f) Start(f, New Date(2023, 3, 1), New Date(2023, 3, 31))))
 
                 Assert.Equal({"Bericht erfolgreich"}, Messages)
-                Assert.Equal({"|", "0|5", "1|3", "3|2"}, sheets.Single)
+                ' The bis day counts, the day after it doesn't.
+                Assert.Equal({"|", "0|5", "2|3", "3|2"}, sheets.Single)
                 PressKey(tabs, Keys.Alt Or Keys.X)
                 Assert.False(cmdReportLogin.Visible)
                 PressKey(frm.Controls.OfType(Of GarlaRen.DraralioDataTools).Single, Keys.Alt Or Keys.X)
@@ -92,6 +95,8 @@ Public Class ExcelReportTests
                 Login(1, New Date(2023, 3, 5, 10, 1, 2), "RKV-View")
                 Login(2, New Date(2023, 3, 6, 11, 2, 3), "RKV-View")
                 Login(2, New Date(2023, 3, 7, 12, 3, 4), "Ticketing")
+                Login(2, New Date(2023, 3, 31, 10, 0, 0), "RKV-View")
+                Login(1, New Date(2023, 4, 1), "RKV-View")
                 Dim folder = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "i910-" & Guid.NewGuid.ToString("N"))).FullName
                 Dim xlsx = Path.Combine(folder, "Datenverwaltung_Auswertung" & Now.ToString("yyyyMMdd") & ".xlsx")
                 Dim frm = StartPlugIn()
@@ -109,15 +114,15 @@ Public Class ExcelReportTests
 
                 export({DialogResult.No})
                 Assert.Equal({"Excel-Tabelle wurde erfolgreich erstellt" & vbNewLine & "Wollen Sie die Excel-Tabelle öffnen?"}, Messages)
-                Assert.Equal({"1 anna 5", "2 bert 6"}, LoginRows(xlsx))
+                Assert.Equal({"1 anna 5", "2 bert 31", "2 bert 6"}, LoginRows(xlsx))
 
                 Login(1, New Date(2023, 3, 8, 9, 0, 0), "RKV-View")
                 Messages.Clear()
                 export({DialogResult.No})
                 Assert.Equal("Excel-Tabelle wurde nicht erstellt!", Messages.Last)
-                Assert.Equal(2, LoginRows(xlsx).Count)
+                Assert.Equal(3, LoginRows(xlsx).Count)
                 export({DialogResult.Yes, DialogResult.No})
-                Assert.Equal({"1 anna 5", "1 anna 8", "2 bert 6"}, LoginRows(xlsx))
+                Assert.Equal({"1 anna 5", "1 anna 8", "2 bert 31", "2 bert 6"}, LoginRows(xlsx))
             End Sub)
     End Sub
 

@@ -286,12 +286,13 @@ Public Class MainControlTests
                 File.WriteAllText(dwf, "x")
                 Dim ds = Db()
                 ds.ExcecuteNonQuery("insert into torterio_dox.pidx (hid) values ('H1')")
-                ds.ExcecuteNonQuery("insert into rkv.t_items_drawing_ref (id, hid, rkv_id, dwf_name) values (1,'','',@d), (2,'H1','R1',@d), (3,'H9','R1',@d), (4,'H1','R1',@m), (5,null,'R2',@d)",
+                ds.ExcecuteNonQuery("insert into rkv.t_items_drawing_ref (id, hid, rkv_id, dwf_name, end_date) values (1,'','',@d,null), (2,'H1','R1',@d,null), (3,'H9','R1',@d,''), (4,'H1','R1',@m,null), (5,null,'R2',@d,null), (6,'','',@d,'20190101'), (7,'H1','R1',@m,'20190101')",
                                     ds.GetNewParameter("@d", dwf), ds.GetNewParameter("@m", Path.Combine(root, "weg.dwf")))
                 Dim frm = StartPlugIn()
                 Click(Find(Of Button)(frm, "cmdCleanDrawingRef"))
                 Dim today = Now.ToString("yyyyMMdd")
-                Assert.Equal({"1|" & today, "2|", "3|" & today, "4|" & today, "5|"}, Rows("select id, end_date from rkv.t_items_drawing_ref order by id"))
+                ' Ended references keep their date.
+                Assert.Equal({"1|" & today, "2|", "3|" & today, "4|" & today, "5|", "6|20190101", "7|20190101"}, Rows("select id, end_date from rkv.t_items_drawing_ref order by id"))
                 Assert.Equal({"Nicht benötigte Verweise wurden erfolgreich bereinigt."}, Messages)
                 Directory.Delete(root, True)
             End Sub)

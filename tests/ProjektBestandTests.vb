@@ -84,6 +84,10 @@ Public Class ProjektBestandTests
                 ' A department of the plan already in the target: found although its direction is empty and its filter unquoted.
                 Db().ExcecuteNonQuery("insert into t_fm_abteilung (rkv_id, name, name_kurz, name_lang, direktion, filter_dstnrk, filter_dstnrzk) values ('P12345-001','Vertrieb','VT','Vertrieb Nord','D2','''30''','40'), ('012345-001','Vertrieb','VT','Vertrieb Nord',null,'30','40')")
                 Db().ExcecuteNonQuery("insert into t_fm_belegpers (version_id, rkv_id, abt_id, pnr) values (5,'P12345-001',2,'102')")
+                ' A detail version of building 002 with rooms only: its rooms get a new version of their own.
+                Db().ExcecuteNonQuery("insert into t_fm_version (id, version, name, ber_id, rkv_id, bestand) values (7,1,'Detail B',2,'P12345-002',0)")
+                Db().ExcecuteNonQuery("select setval('t_fm_version_id_seq', 7)")
+                Db().ExcecuteNonQuery("insert into t_fm_belegpers_raum (version_id, rkv_id, raumnr, raumtyp) values (7,'P12345-002-01-0003','0003','Büro')")
                 WithDialog(Sub(f)
                                Dim lieg = Find(Of ComboBox)(f, "cmbLiegenschaft")
                                Assert.Equal({"Bitte wählen", "Anbau", "Nord"}, Texts(lieg))
@@ -91,19 +95,22 @@ Public Class ProjektBestandTests
                                Assert.Equal({"Bitte wählen", "Nord Neubau (P12345)"}, Texts(Find(Of ComboBox)(f, "cmbProjektsplaene")))
                                Assert.Equal({"Grob (Bestand) 1"}, Texts(Find(Of ComboBox)(f, "cmbGrobVon")))
                                Assert.Equal({"Neue Version"}, Texts(Find(Of ComboBox)(f, "cmbReinigungNach")))
-                               Assert.Equal({"P12345|001|Detail (Bestand) 5"}, Find(Of DataGridView)(f, "dgBeleg").Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("colLiegID").Value & "|" & r.Cells("colOBJID").Value & "|" & r.Cells("colName").Value))
+                               Dim dgBeleg = Find(Of DataGridView)(f, "dgBeleg")
+                               Assert.Equal({"P12345|001|Detail (Bestand) 5", "P12345|002|Detail B 7"}, dgBeleg.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells("colLiegID").Value & "|" & r.Cells("colOBJID").Value & "|" & r.Cells("colName").Value))
+                               dgBeleg.Rows(1).Cells("colChk").Value = True
+                               dgBeleg.Rows(1).Cells("colNachVers").Value = -1
                                SaveAll(f, -1, -1, -1, -1, -1, -1)
                            End Sub)
                 Assert.Equal({"Erfolgreich"}, Messages)
                 Assert.Equal({"a|1|0|0|P12345-001Einkauf|0", "a|2|0|0|P12345-001Vertrieb|0", "a|3|0|0|012345-001Vertrieb|0", "a|4|0|0|012345-001Einkauf|0",
-                              "c|4|2|0|P12345-001-01-0001|0", "c|11|2|0|012345-001-01-0001|0",
-                              "f|1|11|1|P12345-001-01-0001|0", "f|2|12|3|P12345-001-01-0002|0", "f|2|13|3|P99999-001-01-0002|0", "f|7|11|1|012345-001-01-0001|0", "f|8|12|3|012345-001-01-0002|0",
-                              "k|3|0|0|P12345-001-01-0001K1|0", "k|10|0|0|012345-001-01-0001K1|0",
-                              "p|5|1|0|P12345-001100|0", "p|5|1|0|P12345-001101|0", "p|5|2|0|P12345-001102|0", "p|9|3|0|012345-001102|0", "p|9|4|0|012345-001100|0", "p|9|4|0|012345-001101|0",
-                              "r|5|0|0|P12345-001-01-00010001|0", "r|9|0|0|012345-001-01-00010001|0",
-                              "v|1|1|1|P12345|1", "v|2|1|3|P12345|1", "v|3|1|4|P12345|1", "v|4|1|5|P12345|1", "v|5|1|2|P12345-001|1", "v|6|1|6|P12345|1",
-                              "v|7|1|1|012345|1", "v|8|1|3|012345|1", "v|9|1|2|012345-001|1", "v|10|1|4|012345|1", "v|11|1|5|012345|1", "v|12|1|2|012345|0",
-                              "z|6|1|0|P12345P7|0", "z|12|4|0|012345P7|0"}, Stock())
+                              "c|4|2|0|P12345-001-01-0001|0", "c|13|2|0|012345-001-01-0001|0",
+                              "f|1|11|1|P12345-001-01-0001|0", "f|2|12|3|P12345-001-01-0002|0", "f|2|13|3|P99999-001-01-0002|0", "f|8|11|1|012345-001-01-0001|0", "f|9|12|3|012345-001-01-0002|0",
+                              "k|3|0|0|P12345-001-01-0001K1|0", "k|12|0|0|012345-001-01-0001K1|0",
+                              "p|5|1|0|P12345-001100|0", "p|5|1|0|P12345-001101|0", "p|5|2|0|P12345-001102|0", "p|10|3|0|012345-001102|0", "p|10|4|0|012345-001100|0", "p|10|4|0|012345-001101|0",
+                              "r|5|0|0|P12345-001-01-00010001|0", "r|7|0|0|P12345-002-01-00030003|0", "r|10|0|0|012345-001-01-00010001|0", "r|11|0|0|012345-002-01-00030003|0",
+                              "v|1|1|1|P12345|1", "v|2|1|3|P12345|1", "v|3|1|4|P12345|1", "v|4|1|5|P12345|1", "v|5|1|2|P12345-001|1", "v|6|1|6|P12345|1", "v|7|1|2|P12345-002|0",
+                              "v|8|1|1|012345|1", "v|9|1|3|012345|1", "v|10|1|2|012345-001|1", "v|11|1|2|012345|0", "v|12|1|4|012345|1", "v|13|1|5|012345|1", "v|14|2|2|012345|0",
+                              "z|6|1|0|P12345P7|0", "z|14|4|0|012345P7|0"}, Stock())
                 Assert.Equal({"Carport|012345", "Carport|P12345", "Tiefgarage|012345", "Tiefgarage|P12345"}, Rows("select bez, rkv_id from t_fm_parkplatztyp order by 1, 2"))
             End Sub)
     End Sub

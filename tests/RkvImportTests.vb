@@ -75,15 +75,15 @@ Public Class RkvImportTests
             {"T_ITEMS_GEOM", Items("ID,GEOM_TYPE,GEOM,DWG_NAME,GEWERK_ID", {11, "A", New Byte() {1, 2}, "K:\cad\EG.dwg", 1}, {14, "P", New Byte() {3}, "K:\cad\EG.dwg", 1}, {13, "L", New Byte() {4}, "K:\cad\OG.dwg", 1})}}
     End Function
 
-    ''' <summary>The floor with its DWF plan, and current rows of both drawings (one of another trade, one already ended).</summary>
+    ''' <summary>The floor with its DWF plan, and current rows of both drawings (one of another trade, one already ended), EG.dwg in CAD subfolder 0002.</summary>
     Private Shared Sub CurrentRows()
         Dim ds = Db()
         ds.ExcecuteNonQuery("insert into fmsproject (rkv_key, name, classid, dwf) values ('000014','L',2,null), ('000014-001','G',3,null), ('000014-001-001','EG',4,@dwf)", ds.GetNewParameter("@dwf", DwfZiel & "\" & Dwf))
         For Each t In {"t_items_area", "t_items_line", "t_items_point"}
             ds.ExcecuteNonQuery("insert into rkv." & t & " (dwg_name, gewerk_id, rkv_id, start_date, end_date) values (@eg, 1, 'alt', '20200101', null), (@eg, 2, 'anderes Gewerk', '20200101', null), (@og, 1, 'alt', '20200101', null), (@og, 1, 'beendet', '20190101', '20200101')",
-                                ds.GetNewParameter("@eg", Cad & "\EG.dwg"), ds.GetNewParameter("@og", Cad & "\OG.dwg"))
+                                ds.GetNewParameter("@eg", Cad & "\0002\EG.dwg"), ds.GetNewParameter("@og", Cad & "\OG.dwg"))
         Next
-        ds.ExcecuteNonQuery("insert into rkv.t_items_drawing_ref (dwg_name, gewerk_id, rkv_id, start_date) values (@eg, 1, 'alt', '20200101')", ds.GetNewParameter("@eg", Cad & "\EG.dwg"))
+        ds.ExcecuteNonQuery("insert into rkv.t_items_drawing_ref (dwg_name, gewerk_id, rkv_id, start_date) values (@eg, 1, 'alt', '20200101')", ds.GetNewParameter("@eg", Cad & "\0002\EG.dwg"))
     End Sub
 
     ''' <summary>Clicks the cell of a grid's button column, as a user clicks "...".</summary>
@@ -112,7 +112,8 @@ Public Class RkvImportTests
                 EmptyDatabase()
                 NewFolders()
                 CurrentRows()
-                Dim zip = Export("EG.dwg;OG.dwg;", TwoDrawings())
+                Directory.CreateDirectory(Path.Combine(Cad, "0002"))
+                Dim zip = Export("0002\EG.dwg;OG.dwg;UG.dwg;", TwoDrawings(), "dwg/UG.dwg")
                 Dim today = Now.ToString("yyyyMMdd")
                 Dim frm = StartPlugIn()
                 Dim log As String = Nothing
@@ -125,16 +126,18 @@ Public Class RkvImportTests
                         loaded = Unpacked(tempFolders)
                         Assert.Equal({Dwf & "|Ja|" & DwfZiel}, Cells(Find(Of DataGridView)(f, "dgdwf"), "colDWFName", "colDWFVorh", "colZiel"))
                         Dim dgdwg = Find(Of DataGridView)(f, "dgdwg")
-                        Assert.Equal({"EG.dwg|Ja|" & Cad & "\EG.dwg", "OG.dwg|Ja|" & Cad & "\OG.dwg"}, Cells(dgdwg, "colDWGName", "colDWGVorh", "colZielVorschlag"))
-                        ' Both drawings taken over: EG into the folder of its suggestion, OG into the chosen folder.
+                        Assert.Equal({"0002\EG.dwg|Ja|" & Cad & "\0002\EG.dwg", "OG.dwg|Ja|" & Cad & "\OG.dwg", "UG.dwg|Nein|K:\cad\UG.dwg"}, Cells(dgdwg, "colDWGName", "colDWGVorh", "colZielVorschlag"))
+                        ' All drawings taken over: EG into the folder of its suggestion, OG into the chosen folder, UG without a target.
                         dgdwg.ContextMenuStrip.Items("cmnuAlle").PerformClick()
                         dgdwg.Rows(0).Cells("colChk").Value = True
                         Choose(Cad)
-                        ClickCell(dgdwg, "cmdDWGZuw", 0)
-                        dgdwg.Rows(0).Selected = True
+                        ClickCell(dgdwg, "cmdDWGZuw", 1)
+                        dgdwg.Rows(1).Selected = True
                         Answer(DialogResult.Yes)
                         dgdwg.ContextMenuStrip.Items("cmsDWGAuswahl").PerformClick()
-                        Assert.Equal({Cad, Cad}, Cells(dgdwg, "colZiel"))
+                        Assert.Equal({Cad, Cad, Cad}, Cells(dgdwg, "colZiel"))
+                        dgdwg.Rows(0).Cells("colZiel").Value = DBNull.Value
+                        dgdwg.Rows(2).Cells("colZiel").Value = DBNull.Value
                         OnOpen("FMeldungsFenster", Sub(m) log = m.Controls(0).Text)
                         Click(Find(Of Button)(f, "cmdImportRKV"))
                         Click(Find(Of Button)(f, "cmdClose"))
@@ -143,13 +146,15 @@ Public Class RkvImportTests
 
                 Assert.Contains("Import erfolgreich abgeschlossen.", Messages)
                 Assert.Contains("Kopieren von " & Dwf, log)
+                Assert.Contains("Kein Zielpfad(UG.dwg) angegeben", log)
                 ' Files: the new DWF and its room file, the old DWF kept in the history, the DWG files.
                 Assert.Equal("neu", File.ReadAllText(Path.Combine(DwfZiel, Dwf)))
                 Assert.Equal("raum", File.ReadAllText(Path.Combine(DwfZiel, "000014-001-001_raum.txt")))
                 Dim history = Directory.GetDirectories(Path.Combine(DwfZiel, "DWFHistorie")).Single
                 Assert.StartsWith("000014_" & today, Path.GetFileName(history))
                 Assert.Equal("alt", File.ReadAllText(Path.Combine(history, Dwf)))
-                Assert.Equal("EG neu", File.ReadAllText(Path.Combine(Cad, "EG.dwg")))
+                Assert.Equal("EG neu", File.ReadAllText(Path.Combine(Cad, "0002", "EG.dwg")))
+                Assert.Equal({Path.Combine(Cad, "0002"), Path.Combine(Cad, "OG.dwg")}, Directory.GetFileSystemEntries(Cad).OrderBy(Function(e) e))
                 Assert.Equal("OG neu", File.ReadAllText(Path.Combine(Cad, "OG.dwg")))
                 ' Close deleted the unpacked export.
                 Assert.False(Directory.Exists(loaded))
@@ -159,7 +164,7 @@ Public Class RkvImportTests
                 Assert.Equal({"alt|", "anderes Gewerk|", "alt|" & today, "beendet|20200101", "000014-001-002-001|"}, Rows(String.Format(state, "t_items_line")))
                 Assert.Equal({"alt|" & today, "anderes Gewerk|", "alt|", "beendet|20200101", "000014-001-001-001|"}, Rows(String.Format(state, "t_items_point")))
                 Assert.Equal({"alt|" & today, "000014-001-001|"}, Rows(String.Format(state, "t_items_drawing_ref")))
-                Dim eg = Path.Combine(Cad, "EG.dwg"), og = Path.Combine(Cad, "OG.dwg")
+                Dim eg = Path.Combine(Cad, "0002", "EG.dwg"), og = Path.Combine(Cad, "OG.dwg")
                 Assert.Equal({eg & "|1|H1|RAUM|20240301", og & "|1|H2|RAUM|20240301"}, Rows("select dwg_name, gewerk_id, hid, layer, start_date from rkv.t_items_area where hid is not null order by id"))
                 Assert.Equal({og & "|H3", eg & "|H4", eg & "|H5"}, Rows("select dwg_name, hid from rkv.t_items_line where hid is not null union all select dwg_name, hid from rkv.t_items_point where hid is not null union all select dwg_name, hid from rkv.t_items_drawing_ref where hid is not null"))
                 ' The geometries follow their items to the items' new ids.

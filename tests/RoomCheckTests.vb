@@ -83,7 +83,7 @@ Public Class RoomCheckTests
                 ds.ExcecuteNonQuery("insert into t_fm_reinigung (rkv_id) values ('000014-001-E00-051')")
                 ds.ExcecuteNonQuery("insert into t_ku_inventar (rkv_id) values ('000014-001-E00-101'), (''), ('000014-001-E00-001')")
                 ds.ExcecuteNonQuery("insert into t_miet_areal_zuw (key, gewerk_id) values ('000014-001-E00-111',49), ('000014-001-E00-112',1)")
-                ds.ExcecuteNonQuery("insert into t_em_energieflaechen (rkv_id) values ('000014-001-E00-001'), ('000014-001-E00-012')")
+                ds.ExcecuteNonQuery("insert into t_em_energieflaechen (rkv_id) values ('000014-001-E00-001'), ('000014-001-E00-012'), ('000014-001-E00-044')")
                 ds.ExcecuteNonQuery("insert into t_bu_inventar (rkv_id) values ('000014-001-E00-131')")
                 Dim frm = StartPlugIn()
                 Dim seen As New Dictionary(Of String, String())
@@ -93,6 +93,7 @@ Public Class RoomCheckTests
                            For Each m In {"1", "2", "3", "4", "5", "10", "11", "12", "13"}
                                cmb.SelectedValue = m
                                seen(m) = Shown(Find(Of DataGridView)(f, "dgRaum"), "colRKVID")
+                               If m = "12" Then Assert.Equal("Anzahl: 1", Find(Of Label)(f, "lbAnzahl").Text)
                            Next
                        End Sub)
 
@@ -105,7 +106,8 @@ Public Class RoomCheckTests
                 Assert.Equal({"000014-001-E00-051"}, seen("5"))
                 Assert.Equal({"000014-001-E00-101"}, seen("10"))
                 Assert.Equal({"000014-001-E00-111"}, seen("11"))
-                Assert.Equal({"000014-001-E00-001", "000014-001-E00-012"}, seen("12"))
+                ' Energy areas: only the one with neither a room nor an air space.
+                Assert.Equal({"000014-001-E00-044"}, seen("12"))
                 Assert.Equal({"000014-001-E00-131"}, seen("13"))
             End Sub)
     End Sub
