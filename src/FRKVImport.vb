@@ -149,15 +149,17 @@ Public Class FRKVImport
                     'wenn die Checkbox True dann in den Ordner des Vorschlags, sonst in den Zielpfad
                     Dim tZiel As String = dg.Cells("colZiel").Value.ToString
                     If Not IsDBNull(dg.Cells("colChk").Value) AndAlso dg.Cells("colChk").Value Then tZiel = Path.GetDirectoryName(dg.Cells("colZielVorschlag").Value)
-                    If File.Exists(srcDWGPath) AndAlso tZiel = String.Empty Then
-                        m_Meldung.Append("Kein Zielpfad(" & dg.Cells("colDwgname").Value.ToString & ") angegeben" & vbNewLine)
-                    ElseIf File.Exists(srcDWGPath) Then
-                        Dim tDest As String = tZiel & "\" & tFilenamedwg
-                        If File.Exists(tDest) Then
-                            File.Delete(tDest)
+                    If File.Exists(srcDWGPath) Then
+                        If tZiel <> String.Empty Then
+                            Dim tDest As String = tZiel & "\" & tFilenamedwg
+                            If File.Exists(tDest) Then
+                                File.Delete(tDest)
+                            End If
+                            File.Copy(srcDWGPath, tDest)
+                            m_Meldung.Append("Kopieren von " & dg.Cells("colDwgname").Value.ToString & " In den Ordner " & tZiel & vbNewLine)
+                        Else
+                            m_Meldung.Append("Kein Zielpfad(" & dg.Cells("colDwgname").Value.ToString & ") angegeben" & vbNewLine)
                         End If
-                        File.Copy(srcDWGPath, tDest)
-                        m_Meldung.Append("Kopieren von " & dg.Cells("colDwgname").Value.ToString & " In den Ordner " & tZiel & vbNewLine)
                     Else
                         m_Meldung.Append(tFilenamedwg & " konnte nicht im expdat File gefunden werden(dwg Ordner)" & vbNewLine)
                     End If
