@@ -5,8 +5,8 @@ Imports TORTERIO.LogHandler
 
 ''' <summary>
 ''' These are shared helpers for copying planning data into existing projects. Every method
-''' catches its own exceptions and logs or shows them. Failures come back as False, Nothing or 0
-''' rather than as exceptions.
+''' catches its own exceptions and logs or shows them. Failures come back as False or Nothing,
+''' except from the version, department and delete helpers, which throw them on to the copy.
 ''' </summary>
 Public Class DBLayer
 
@@ -316,7 +316,7 @@ Public Class DBLayer
     End Function
 
     ''' <summary>
-    ''' This copies parking rows under area id 2. The department of each row is resolved or
+    ''' This copies parking rows under area id 6. The department of each row is resolved or
     ''' copied before insertion.
     ''' </summary>
     Public Shared Function InsertParkplatzmanagment(ds As TORTERIODataSource, dt As DataTable, VersID As Integer, RKVIDNeu As String, UserId As Integer, RKVIDAlt As String) As Boolean
@@ -325,20 +325,21 @@ Public Class DBLayer
             Dim NeueVersion As Boolean = False
 
             If VersID = "-1" Then
-                VersID = InsertVersion(ds, RKVIDNeu, 2, UserId, RKVIDAlt)
+                VersID = InsertVersion(ds, RKVIDNeu, 6, UserId, RKVIDAlt)
                 NeueVersion = True
             Else
-                NeueVersion = DeleteT_FM_BELEGPARKPLATZ(ds, RKVIDNeu, 2, VersID)
+                NeueVersion = DeleteT_FM_BELEGPARKPLATZ(ds, RKVIDNeu, 6, VersID)
             End If
             If NeueVersion Then
                 For Each dr As DataRow In dt.Rows
                     Dim ibm As New InsertUpateManager(ds, "T_FM_Parkplatz")
 
-                    Dim succ As String = ""
-                    ' For a six-character project key, the department key is built from the
-                    ' project key, a hyphen and characters 7 to 9 of the source department's
-                    ' rkv_id. For example, "B12345" and "P12345-X0712" give "B12345-X07". The
-                    ' source rkv_id must be at least ten characters long, or Substring throws.
+                    Dim succ As String = RKVIDNeu
+                    ' The department is looked up in and copied into the key succ. For a
+                    ' six-character project key, it is built from the project key, a hyphen and
+                    ' characters 7 to 9 of the source department's rkv_id. For example, "B12345"
+                    ' and "P12345-X0712" give "B12345-X07". The source rkv_id must be at least ten
+                    ' characters long, or Substring throws.
                     If RKVIDNeu.Length = 6 Then
                         Dim s As String = "select rkv_id from t_fm_abteilung where  id=" & dr("abt_id")
                         Dim t As DataTable = ds.RunQuery(s)
@@ -350,7 +351,7 @@ Public Class DBLayer
                     Dim AbtTmp As DataTable = AbteilungVorhanden(ds, succ, dr("abt_id"))
                     If AbtTmp.Rows.Count = 0 Then
                         'Bei Abteilung Neues AbteilungsID Einfügen 
-                        AbteilungsID = InsertABTID(ds, RKVIDNeu, dr("rkv_id"), dr("abt_id"))
+                        AbteilungsID = InsertABTID(ds, succ, dr("rkv_id"), dr("abt_id"))
                     Else
                         AbteilungsID = AbtTmp.Rows(0)("ID")
                     End If
@@ -390,8 +391,8 @@ Public Class DBLayer
 
     ''' <summary>
     ''' This copies the source department rows matching both AbteilungsIDAlt and RKVIDAlt,
-    ''' giving them RKVIDNeu. If no row matches, nothing is inserted. On failure it logs and
-    ''' returns 0.
+    ''' giving them RKVIDNeu. If no row matches, nothing is inserted. On failure it logs the
+    ''' error and throws it on, so the caller's copy stops.
     ''' </summary>
     Public Shared Function InsertABTID(ds As TORTERIODataSource, RKVIDNeu As String, RKVIDAlt As String, AbteilungsIDAlt As String) As Integer
         Try
@@ -431,6 +432,7 @@ Public Class DBLayer
             Return dtTmp.Rows(0)("Maxid")
         Catch ex As Exception
             LogError(GetType(DBLayer), "Fehler", ex)
+            Throw
         End Try
     End Function
 
@@ -469,7 +471,7 @@ Public Class DBLayer
 
     ''' <summary>
     ''' This creates the next version for RKVIDNeu and area Berid and returns its id. On failure
-    ''' it logs the error and returns 0.
+    ''' it logs the error and throws it on, so the caller's copy stops.
     ''' </summary>
     Public Shared Function InsertVersion(ds As TORTERIODataSource, RKVIDNeu As String, Berid As Integer, UserID As Integer, RKVIDAlt As String) As Integer
         Try
@@ -513,21 +515,22 @@ Public Class DBLayer
             ibm.AddDataParameter("chdat", Now)
             ibm.PerformInsert()
 
-            ' The new id is taken as the highest id in the whole table rather than read back
-            ' from the insert.
-            Dim QueryMaxVersID As String = "select max(id) as maxid from t_fm_Version"
-            Return ds.RunQuery(QueryMaxVersID).Rows(0)("maxid")
+            ' The new id is taken as the highest id of this key, area and number rather than read
+            ' back from the insert.
+            Dim QueryMaxVersID As String = "select max(id) as maxid from t_fm_Version where rkv_id=@rkvid and ber_id=@berid and version=@version"
+            Return ds.RunQuery(QueryMaxVersID, ds.GetNewParameter("@rkvid", RKVIDNeu), ds.GetNewParameter("@berid", Berid), ds.GetNewParameter("@version", VersionID)).Rows(0)("maxid")
 
 
         Catch ex As Exception
             LogError(GetType(DBLayer), "Fehler beim Einfügen der Version", ex)
+            Throw
         End Try
     End Function
 
     ''' <summary>
     ''' This asks the user before deleting. Yes deletes the area rows of Berid in VersID and
-    ''' returns True. No returns False without deleting. An exception is logged and returns
-    ''' False.
+    ''' returns True. No returns False without deleting. An exception is logged and thrown on,
+    ''' so the caller's copy stops.
     ''' </summary>
     Public Shared Function DeleteT_FM_BELEGFLAECHE(ds As TORTERIODataSource, RKVIDNeu As String, Berid As Integer, VersID As Integer) As Boolean
         Try
@@ -542,7 +545,7 @@ Public Class DBLayer
 
         Catch ex As Exception
             LogError(GetType(DBLayer), "Fehler beim Löschen der Version", ex)
-            Return False
+            Throw
         End Try
     End Function
     Public Shared Function DeleteT_FM_BELEGPERS(ds As TORTERIODataSource, RKVIDNeu As String, Berid As Integer, VersID As Integer) As Boolean
@@ -556,7 +559,7 @@ Public Class DBLayer
 
         Catch ex As Exception
             LogError(GetType(DBLayer), "Fehler beim Löschen der Version(Detail)", ex)
-            Return False
+            Throw
         End Try
     End Function
     Public Shared Function DeleteT_FM_BELEGPERSRAUM(ds As TORTERIODataSource, RKVIDNeu As String, Berid As Integer, VersID As Integer) As Boolean
@@ -570,7 +573,7 @@ Public Class DBLayer
 
         Catch ex As Exception
             LogError(GetType(DBLayer), "Fehler beim Löschen der Version(Persraum)", ex)
-            Return False
+            Throw
         End Try
 
     End Function
@@ -585,7 +588,7 @@ Public Class DBLayer
 
         Catch ex As Exception
             LogError(GetType(DBLayer), "Fehler beim Löschen der Version(Kosten)", ex)
-            Return False
+            Throw
         End Try
     End Function
 
@@ -600,7 +603,7 @@ Public Class DBLayer
 
         Catch ex As Exception
             LogError(GetType(DBLayer), "Fehler beim Löschen der Version(Reinigung)", ex)
-            Return False
+            Throw
         End Try
     End Function
     Public Shared Function DeleteT_FM_BELEGPARKPLATZ(ds As TORTERIODataSource, RKVIDNeu As String, Berid As Integer, VersID As Integer) As Boolean
@@ -616,7 +619,7 @@ Public Class DBLayer
 
         Catch ex As Exception
             LogError(GetType(DBLayer), "Fehler beim Löschen der Version(Parkplatz)", ex)
-            Return False
+            Throw
         End Try
     End Function
 

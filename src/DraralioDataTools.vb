@@ -87,8 +87,8 @@ Partial Public Class DraralioDataTools
 
         Try
 
-            ' Every step below runs inside one Try. An exception skips all remaining steps and
-            ' shows no message.
+            ' Every step below runs inside one Try. An exception skips all remaining steps; the
+            ' handler shows it and applies the rights.
             m_ds = XMLProject.ActiveProject.GetDataSource(My.Settings.DataSource)
             m_PluginManager = PlugInManager
             ' The header is added to panTop before the control state and rights are applied.
@@ -124,7 +124,10 @@ Partial Public Class DraralioDataTools
             LoadKarteireiterOrdner()
             Tabcontrol.Focus()
         Catch ex As Exception
-
+            TORTERIO.LogHandler.ShowError(GetType(DraralioDataTools), "Fehler beim Laden " & ex.Message, ex)
+            ' Cleanup stays off, as its right was not worked out.
+            cmdRKVCleanUp.Enabled = False
+            ApplyRights()
         End Try
 
 
@@ -185,13 +188,14 @@ Partial Public Class DraralioDataTools
             cmbGVersionBHLL.DisplayMember = "NAME"
             cmbGVersionBHLL.DataSource = dt
 
-            ' The connection is closed on success and in the handler. After a failure, one or both
-            ' combos may stay unbound.
+            ' The connection is closed on success and in the handler. After a failure, shown by the
+            ' handler, one or both combos may stay unbound.
             m_ds.CloseConnection()
         Catch ex As Exception
             If m_ds IsNot Nothing Then
                 m_ds.CloseConnection()
             End If
+            TORTERIO.LogHandler.ShowError(GetType(DraralioDataTools), "Fehler beim Laden der Versionen " & ex.Message, ex)
 
         End Try
 

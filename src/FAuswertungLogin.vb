@@ -71,8 +71,8 @@ Public Class FAuswertungLogin
             sql &= " from T_FM_LOG" & vbNewLine
             sql &= " left join ixuser on ixuser.id = [uid] / ((((utc_bin - (datename(ss,[date]) * 64) - datename(minute,[date])) / 4096) +7 ) * 73)" & vbNewLine
             sql &= " where MSG = 'login'" & vbNewLine
-            sql &= " and date > convert(datetime,'" & dtpVon.Value.ToString & "',103)" & vbNewLine
-            sql &= " and date < convert(datetime,'" & dtpBis.Value.Date.AddDays(1).ToString & "',103)" & vbNewLine
+            sql &= " and date > convert(datetime,'" & dtpVon.Value.ToString("dd/MM/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "',103)" & vbNewLine
+            sql &= " and date < convert(datetime,'" & dtpBis.Value.Date.AddDays(1).ToString("dd/MM/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "',103)" & vbNewLine
             ' If both boxes are checked, the app names are combined with OR. If neither is
             ' checked, no APP_NAME filter is added and logins from all apps are counted.
             If chkRKVVIEWLogin.Checked = True AndAlso chkTicketLogin.Checked = True Then
@@ -265,8 +265,8 @@ Public Class FAuswertungLogin
                     sql &= " from T_FM_LOG" & vbNewLine
                     sql &= " left join ixuser on ixuser.id = [uid] / ((((utc_bin - (datename(ss,[date]) * 64) - datename(minute,[date])) / 4096) +7 ) * 73)" & vbNewLine
                     sql &= " where MSG = 'login'" & vbNewLine
-                    sql &= " and date > convert(datetime,'" & dtpVon.Value.ToString & "',103)" & vbNewLine
-                    sql &= " and date < convert(datetime,'" & dtpBis.Value.Date.AddDays(1).ToString & "',103)" & vbNewLine
+                    sql &= " and date > convert(datetime,'" & dtpVon.Value.ToString("dd/MM/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "',103)" & vbNewLine
+                    sql &= " and date < convert(datetime,'" & dtpBis.Value.Date.AddDays(1).ToString("dd/MM/yyyy HH:mm:ss", Globalization.CultureInfo.InvariantCulture) & "',103)" & vbNewLine
                     If chkRKVVIEWLogin.Checked = True AndAlso chkTicketLogin.Checked = True Then
                         sql &= "and  ([APP_NAME] ='RKV-View' or [APP_NAME] ='Ticketing')"
                     Else

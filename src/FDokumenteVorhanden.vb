@@ -83,9 +83,9 @@ Public Class FDokumenteVorhanden
 
             Dim dv As DataView = dt.DefaultView
             If radJa.Checked Then
-                ' Ja lists rows where either file exists, and Nein lists rows where neither
-                ' exists. DataView column names ignore case.
-                dv.RowFilter = "vorhanden='Ja' or vorhandenlabel='Ja'"
+                ' Ja lists rows where any file exists, also the one without the name, and Nein
+                ' lists rows where neither exists. DataView column names ignore case.
+                dv.RowFilter = "vorhanden like 'Ja*' or vorhandenlabel='Ja'"
             ElseIf radNein.Checked Then
                 dv.RowFilter = "vorhanden='Nein' and vorhandenlabel='Nein'"
             End If

@@ -324,6 +324,10 @@ Public Class FFehlendeRaumzuweisung
         End Try
     End Sub
 
+    Private Sub FFehlendeRaumzuweisung_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        m_timer.Dispose()
+    End Sub
+
     Private Sub cmdClose_Click(sender As Object, e As EventArgs) Handles cmdClose.Click
         Try
             Me.Close()
@@ -398,11 +402,12 @@ Public Class FFehlendeRaumzuweisung
     ''' numeric term.
     ''' </summary>
     Private Sub FillList(Optional Filter As String = "")
+        If m_dt Is Nothing Then Exit Sub
         Dim strFilter As String = ""
         If Not Filter = String.Empty AndAlso Not Filter = My.Resources.strFilterBox Then
             For Each dc As DataColumn In m_dt.Columns
                 If dc.DataType.FullName = GetType(String).FullName Then
-                    strFilter &= dc.ColumnName & " Like '*" & Filter.Replace("'", "''") & "*' OR "
+                    strFilter &= dc.ColumnName & " Like '*" & Filter.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]") & "*' OR "
                 ElseIf IsNumeric(Filter) AndAlso Not dc.DataType Is GetType(DateTime) Then
                     Dim mysearch As String = Filter.Replace(",", ".").TrimEnd(".").TrimStart(".")
                     If CharCount(mysearch, ".") = 1 Then

@@ -189,7 +189,7 @@ Public Class FProjekt2Bestand
     End Function
     Private Function ParkplatzVersionNach(ByVal RKVIDLieg As String) As DataTable
         Dim sql As String
-        sql = "select id,name from t_fm_version where ber_id =2 and left(rkv_id,6)='" & Replace(RKVIDLieg, "'", "''") & "'"
+        sql = "select id,name from t_fm_version where ber_id =6 and left(rkv_id,6)='" & Replace(RKVIDLieg, "'", "''") & "'"
         Dim dtTmp As DataTable = m_ds.RunQuery(sql)
 
         TORTERIO.BLL.FMCommon.InsertLeerzeileToDatatable(dtTmp, "id", "name", "Neue Version")

@@ -33,7 +33,9 @@ Public Class FRKVClean
             lblAnzahl.Text = cmbPreviewSec.Text & "  Anazhl: " & CType(dgData.DataSource, DataTable).Rows.Count
 
         Catch ex As Exception
-
+            dgData.DataSource = Nothing
+            lblAnzahl.Text = ""
+            MsgBox("Fehler bei der Vorschau!" & vbNewLine & ex.Message, MsgBoxStyle.Exclamation)
         End Try
         m_datasource.CloseConnection()
     End Sub

@@ -142,6 +142,8 @@ Public Class FRKVImport
                     End If
                 Next
                 For Each dg As DataGridViewRow In dgdwg.Rows
+                    'nur die zur Übernahme ausgewählten DWGs kopieren
+                    If Not dg.Cells("colUebernahme").Value = True Then Continue For
                     Dim Dwgnam() As String = dg.Cells("coldwgname").Value.ToString().Split("\")
                     Dim tFilenamedwg As String = Dwgnam(Dwgnam.Length() - 1)
                     Dim srcDWGPath As String = Path.Combine(m_TempFolder, "dwg\")
@@ -171,10 +173,10 @@ Public Class FRKVImport
                     'wenn die Checkbox True dann den Vorschlagspfad, sonst den Zielpfad
                     If Not IsDBNull(dg.Cells("colChk").Value) AndAlso dg.Cells("colChk").Value Then
                         Dim Dwgnam() As String = dg.Cells("coldwgname").Value.ToString().Split("\")
-                        dicDWGs.Add(Dwgnam(Dwgnam.Length() - 1), Path.GetDirectoryName(dg.Cells("colZielVorschlag").Value))
+                        dicDWGs(Dwgnam(Dwgnam.Length() - 1)) = Path.GetDirectoryName(dg.Cells("colZielVorschlag").Value)
                     ElseIf Not IsDBNull(dg.Cells("colZiel").Value) Then
                         Dim Dwgnam() As String = dg.Cells("coldwgname").Value.ToString().Split("\")
-                        dicDWGs.Add(Dwgnam(Dwgnam.Length() - 1), dg.Cells("colZiel").Value)
+                        dicDWGs(Dwgnam(Dwgnam.Length() - 1)) = dg.Cells("colZiel").Value
                     End If
                 End If
             Next
@@ -293,6 +295,7 @@ Public Class FRKVImport
             End If
         Catch ex As Exception
             TORTERIO.LogHandler.ShowError(GetType(FRKVImport), "Fehler beim Import!" & vbNewLine & ex.Message, ex)
+            Throw
         End Try
     End Sub
     Private Sub cmdFileAuswahl_Click(sender As Object, e As EventArgs) Handles cmdFileAuswahl.Click
@@ -310,6 +313,7 @@ Public Class FRKVImport
                         entry.Extract(m_TempFolder)
                     End If
                 Next
+                ZipFile.Dispose()
                 Dim dsExportinfo As New DataSet
                 dsExportinfo.ReadXml(Path.Combine(m_TempFolder, "Exportinfo.xml"))
                 dsExportinfo.Tables(0).TableName = "Exportinfo"
@@ -415,7 +419,11 @@ Public Class FRKVImport
                                 DWFAusgabe()
                                 DWGAusgabe(dsExportinfo)
 
-
+                                m_dsArea = New DataSet
+                                m_dsLine = New DataSet
+                                m_dsPoint = New DataSet
+                                m_dsRef = New DataSet
+                                m_dsGEOM = New DataSet
 
                                 If System.IO.File.Exists(System.IO.Path.Combine(m_TempFolder, "T_ITEMS_AREA_Schema.xml")) Then
                                     m_dsArea.ReadXmlSchema(System.IO.Path.Combine(m_TempFolder, "T_ITEMS_AREA_Schema.xml"))
@@ -436,6 +444,11 @@ Public Class FRKVImport
                                     m_dsRef.ReadXmlSchema(System.IO.Path.Combine(m_TempFolder, "T_ITEMS_DRAWING_REF_Schema.xml"))
                                     m_dsRef.ReadXml(System.IO.Path.Combine(m_TempFolder, "T_ITEMS_DRAWING_REF.xml"))
                                     m_dsRef.Tables(0).TableName = "T_ITEMS_DRAWING_REF"
+                                End If
+                                If System.IO.File.Exists(System.IO.Path.Combine(m_TempFolder, "T_ITEMS_GEOM_Schema.xml")) Then
+                                    m_dsGEOM.ReadXmlSchema(System.IO.Path.Combine(m_TempFolder, "T_ITEMS_GEOM_Schema.xml"))
+                                    m_dsGEOM.ReadXml(System.IO.Path.Combine(m_TempFolder, "T_ITEMS_GEOM.xml"))
+                                    m_dsGEOM.Tables(0).TableName = "T_ITEMS_GEOM"
                                 End If
 
                                 fpr.Close()
@@ -591,7 +604,7 @@ Public Class FRKVImport
                         ElseIf tref.Rows.Count > 0 Then
                             dr.Item("dwgZielVorschlag") = tref.Rows(0).Item("dwg_name")
                         End If
-                        If System.IO.Directory.Exists(Path.Combine(m_DWGPfad, s)) Then
+                        If System.IO.Directory.Exists(Path.GetDirectoryName(Path.Combine(m_DWGPfad, s))) Then
                             dr.Item("pfadvorh") = "Ja"
                         Else
                             dr.Item("pfadvorh") = "Nein"
@@ -667,8 +680,7 @@ Public Class FRKVImport
                 Dim dr As DataGridViewRow = dgdwf.Rows.Item(e.RowIndex)
                 If dgdwf.Columns(e.ColumnIndex).Name = "cmdZuw" Then
                     Dim fb As New FolderBrowserDialog
-                    fb.ShowDialog()
-                    dgdwf.Rows(e.RowIndex).Cells("colZiel").Value = fb.SelectedPath
+                    If fb.ShowDialog() = DialogResult.OK Then dgdwf.Rows(e.RowIndex).Cells("colZiel").Value = fb.SelectedPath
                 End If
             End If
         Catch ex As Exception
@@ -705,8 +717,7 @@ Public Class FRKVImport
                 Dim dr As DataGridViewRow = dgdwg.Rows.Item(e.RowIndex)
                 If dgdwg.Columns(e.ColumnIndex).Name = "cmdDWGZuw" Then
                     Dim fb As New FolderBrowserDialog
-                    fb.ShowDialog()
-                    dgdwg.Rows(e.RowIndex).Cells("colZiel").Value = fb.SelectedPath
+                    If fb.ShowDialog() = DialogResult.OK Then dgdwg.Rows(e.RowIndex).Cells("colZiel").Value = fb.SelectedPath
                 End If
             End If
         Catch ex As Exception

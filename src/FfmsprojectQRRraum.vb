@@ -24,6 +24,10 @@ Public Class FfmsprojectQRRraum
         AddHandler m_timer.Tick, AddressOf OnTimer
     End Sub
 
+    Private Sub FfmsprojectQRRraum_FormClosed(sender As Object, e As FormClosedEventArgs) Handles Me.FormClosed
+        m_timer.Dispose()
+    End Sub
+
     Private Sub FfmsprojectQRRRaum_Load(sender As Object, e As System.EventArgs) Handles MyBase.Load
         Try
             ' Columns must exist before binding, because AutoGenerateColumns is off and the grid
@@ -209,6 +213,7 @@ Public Class FfmsprojectQRRraum
     End Sub
 
     Private Sub FillList(Optional ByVal Filter As String = "")
+        If m_dt Is Nothing Then Exit Sub
         Dim strFilter As String = ""
 
         ' The placeholder text counts as no filter, so leaving the box empty shows all rows.
@@ -216,9 +221,10 @@ Public Class FfmsprojectQRRraum
             'Filter String erzeugen
             For Each ObjCol As DataColumn In m_dt.Columns
                 If ObjCol.DataType.FullName = GetType(String).FullName Then
-                    ' Quotes are doubled so the search text cannot end the Like literal early. The
-                    ' * on each side makes it a contains match.
-                    strFilter &= ObjCol.ColumnName & " Like '*" & Filter.Replace("'", "''") & "*' OR "
+                    ' Quotes are doubled so the search text cannot end the Like literal early, and
+                    ' [, * and % are bracketed to stand for themselves. The * on each side makes it
+                    ' a contains match.
+                    strFilter &= ObjCol.ColumnName & " Like '*" & Filter.Replace("'", "''").Replace("[", "[[]").Replace("*", "[*]").Replace("%", "[%]") & "*' OR "
                 ElseIf IsNumeric(Filter) AndAlso Not ObjCol.DataType Is GetType(Date) Then
                     ' A comma is turned into a point because DataView expressions take a point as
                     ' the decimal separator.
