@@ -424,10 +424,10 @@ Public Class DBLayer
                 ibm.PerformInsert()
             Next
 
-            ' The returned value is computed after the copies, from the highest id across all
-            ' projects: the id of the department just copied.
-            query = "select max(id) as maxid from t_fm_abteilung"
-            dtTmp = ds.RunQuery(query)
+            ' The returned value is computed after the copies, from the highest id of RKVIDNeu:
+            ' the id of the department just copied.
+            query = "select max(id) as maxid from t_fm_abteilung where rkv_id=@rkvid"
+            dtTmp = ds.RunQuery(query, ds.GetNewParameter("@rkvid", RKVIDNeu))
 
             Return dtTmp.Rows(0)("Maxid")
         Catch ex As Exception

@@ -20,17 +20,19 @@ Public Class DocumentTests
                 Assert.Equal({"4", "5"}, Column(dg, "colDocID").OrderBy(Function(x) x))
                 Assert.Equal("Anzahl 2", Find(Of Label)(f, "lbanzahl").Text)
                 Find(Of RadioButton)(f, "radJa").Checked = True
-                Assert.Equal({"1", "2"}, Column(dg, "colDocID"))
-                Assert.Equal({"Mietvertrag", "Plan"}, Column(dg, "colName"))
-                Assert.Equal({"Ja", "Nein"}, Column(dg, "colvorh"))
-                Assert.Equal({"Nein", "Ja"}, Column(dg, "colvorhLabel"))
+                ' Document 3 is found only under its folder's path without the name: listed under Ja too.
+                Assert.Equal({"1", "2", "3"}, Column(dg, "colDocID"))
+                Assert.Equal({"Mietvertrag", "Plan", ""}, Column(dg, "colName"))
+                Assert.Equal({"Ja", "Nein", "Ja PfadNein"}, Column(dg, "colvorh"))
+                Assert.Equal({"Nein", "Ja", ""}, Column(dg, "colvorhLabel"))
 
                 Menu(dg, "cmnAlleMarkieren")
                 Click(Find(Of Button)(f, "cmdCopy"))
                 Dim p = dir.Replace("/", "\")
                 Assert.Equal(String.Join(vbNewLine, vbTab & "Dokumentenname	AZ	Pfad	Vorh.	Pfad Label	Vorh. Label	Datum Beginn	Datum Ende	DOCID",
                                          $"False	Mietvertrag	AZ1	{p}\vertrag.pdf	Ja	{p}\vertrag.pdf	Nein			1",
-                                         $"False	Plan	AZ2	{p}\plan.dwg	Nein	{p}\plan_v2.dwg	Ja			2"), Clipboard.GetText())
+                                         $"False	Plan	AZ2	{p}\plan.dwg	Nein	{p}\plan_v2.dwg	Ja			2",
+                                         $"False			{p}\alt.pdf	Ja PfadNein	{p}\alt\x.pdf				3"), Clipboard.GetText())
 
                 Answer(DialogResult.No, DialogResult.Yes)
                 ClickCell(dg, "colDelete", 1)
@@ -38,7 +40,7 @@ Public Class DocumentTests
                 Assert.Equal({"Das Kopieren in die Zwischenablage war erfolgreich", "Wollen Sie den Eintrag wirklich löschen?", "Wollen Sie den Eintrag wirklich löschen?", "Daten gelöscht"}, Messages)
                 Assert.Equal({1, 3, 4, 5}, Ids("ixdoc", "id"))
                 Assert.Equal({1, 4}, Ids("t_doc_ext", "docid"))
-                Assert.Equal({"1"}, Column(dg, "colDocID"))
+                Assert.Equal({"1", "3"}, Column(dg, "colDocID"))
             End Sub)
     End Sub
 

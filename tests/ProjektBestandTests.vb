@@ -84,6 +84,10 @@ Public Class ProjektBestandTests
                 ' A department of the plan already in the target: found although its direction is empty and its filter unquoted.
                 Db().ExcecuteNonQuery("insert into t_fm_abteilung (rkv_id, name, name_kurz, name_lang, direktion, filter_dstnrk, filter_dstnrzk) values ('P12345-001','Vertrieb','VT','Vertrieb Nord','D2','''30''','40'), ('012345-001','Vertrieb','VT','Vertrieb Nord',null,'30','40')")
                 Db().ExcecuteNonQuery("insert into t_fm_belegpers (version_id, rkv_id, abt_id, pnr) values (5,'P12345-001',2,'102')")
+                ' Two parking rows of a building with a department not yet in the property: it is copied once, into the building.
+                Db().ExcecuteNonQuery("insert into t_fm_abteilung (id, rkv_id, name, name_kurz, name_lang, direktion, filter_dstnrk, filter_dstnrzk) values (9,'P12345-001','Fuhrpark','FP','Fuhrpark Nord','D3','50','60')")
+                Db().ExcecuteNonQuery("select setval('t_fm_abteilung_id_seq', 9)")
+                Db().ExcecuteNonQuery("insert into t_fm_parkplatz (version_id, rkv_id, abt_id, pnum) values (6,'P12345-001',9,'P8'), (6,'P12345-001',9,'P9')")
                 ' A detail version of building 002 with rooms only: its rooms get a new version of their own.
                 Db().ExcecuteNonQuery("insert into t_fm_version (id, version, name, ber_id, rkv_id, bestand) values (7,1,'Detail B',2,'P12345-002',0)")
                 Db().ExcecuteNonQuery("select setval('t_fm_version_id_seq', 7)")
@@ -102,15 +106,15 @@ Public Class ProjektBestandTests
                                SaveAll(f, -1, -1, -1, -1, -1, -1)
                            End Sub)
                 Assert.Equal({"Erfolgreich"}, Messages)
-                Assert.Equal({"a|1|0|0|P12345-001Einkauf|0", "a|2|0|0|P12345-001Vertrieb|0", "a|3|0|0|012345-001Vertrieb|0", "a|4|0|0|012345-001Einkauf|0",
+                Assert.Equal({"a|1|0|0|P12345-001Einkauf|0", "a|2|0|0|P12345-001Vertrieb|0", "a|3|0|0|012345-001Vertrieb|0", "a|9|0|0|P12345-001Fuhrpark|0", "a|10|0|0|012345-001Einkauf|0", "a|11|0|0|012345-001Fuhrpark|0",
                               "c|4|2|0|P12345-001-01-0001|0", "c|13|2|0|012345-001-01-0001|0",
                               "f|1|11|1|P12345-001-01-0001|0", "f|2|12|3|P12345-001-01-0002|0", "f|2|13|3|P99999-001-01-0002|0", "f|8|11|1|012345-001-01-0001|0", "f|9|12|3|012345-001-01-0002|0",
                               "k|3|0|0|P12345-001-01-0001K1|0", "k|12|0|0|012345-001-01-0001K1|0",
-                              "p|5|1|0|P12345-001100|0", "p|5|1|0|P12345-001101|0", "p|5|2|0|P12345-001102|0", "p|10|3|0|012345-001102|0", "p|10|4|0|012345-001100|0", "p|10|4|0|012345-001101|0",
+                              "p|5|1|0|P12345-001100|0", "p|5|1|0|P12345-001101|0", "p|5|2|0|P12345-001102|0", "p|10|3|0|012345-001102|0", "p|10|10|0|012345-001100|0", "p|10|10|0|012345-001101|0",
                               "r|5|0|0|P12345-001-01-00010001|0", "r|7|0|0|P12345-002-01-00030003|0", "r|10|0|0|012345-001-01-00010001|0", "r|11|0|0|012345-002-01-00030003|0",
                               "v|1|1|1|P12345|1", "v|2|1|3|P12345|1", "v|3|1|4|P12345|1", "v|4|1|5|P12345|1", "v|5|1|2|P12345-001|1", "v|6|1|6|P12345|1", "v|7|1|2|P12345-002|0",
-                              "v|8|1|1|012345|1", "v|9|1|3|012345|1", "v|10|1|2|012345-001|1", "v|11|1|2|012345|0", "v|12|1|4|012345|1", "v|13|1|5|012345|1", "v|14|2|2|012345|0",
-                              "z|6|1|0|P12345P7|0", "z|14|4|0|012345P7|0"}, Stock())
+                              "v|8|1|1|012345|1", "v|9|1|3|012345|1", "v|10|1|2|012345-001|1", "v|11|1|2|012345|0", "v|12|1|4|012345|1", "v|13|1|5|012345|1", "v|14|1|6|012345|1",
+                              "z|6|1|0|P12345P7|0", "z|6|9|0|P12345-001P8|0", "z|6|9|0|P12345-001P9|0", "z|14|10|0|012345P7|0", "z|14|11|0|012345-001P8|0", "z|14|11|0|012345-001P9|0"}, Stock())
                 Assert.Equal({"Carport|012345", "Carport|P12345", "Tiefgarage|012345", "Tiefgarage|P12345"}, Rows("select bez, rkv_id from t_fm_parkplatztyp order by 1, 2"))
             End Sub)
     End Sub
@@ -143,7 +147,7 @@ Public Class ProjektBestandTests
             Sub()
                 WritePlan()
                 Dim ds = Db()
-                ds.ExcecuteNonQuery("insert into t_fm_version (id, version, name, ber_id, rkv_id, bestand) values (7,1,'Alt',1,'012345',1), (8,1,'Alt',3,'012345',1), (9,1,'Alt',2,'012345-001',1), (10,1,'Alt',4,'012345',1), (11,1,'Alt',5,'012345',1), (12,2,'Alt',2,'012345',0)")
+                ds.ExcecuteNonQuery("insert into t_fm_version (id, version, name, ber_id, rkv_id, bestand) values (7,1,'Alt',1,'012345',1), (8,1,'Alt',3,'012345',1), (9,1,'Alt',2,'012345-001',1), (10,1,'Alt',4,'012345',1), (11,1,'Alt',5,'012345',1), (12,1,'Alt',6,'012345',1)")
                 ds.ExcecuteNonQuery("select setval('t_fm_version_id_seq', 12)")
                 ds.ExcecuteNonQuery("insert into t_fm_abteilung (id, rkv_id, name, name_kurz, name_lang, direktion, filter_dstnrk, filter_dstnrzk) values (2,'012345-001','Einkauf','EK','Einkauf Nord','D1','10','20')")
                 ds.ExcecuteNonQuery("select setval('t_fm_abteilung_id_seq', 2)")
@@ -163,13 +167,35 @@ Public Class ProjektBestandTests
 
                 Messages.Clear()
                 Answer(DialogResult.Yes, DialogResult.Yes, DialogResult.Yes, DialogResult.Yes, DialogResult.Yes, DialogResult.Yes, DialogResult.Yes)
-                WithDialog(Sub(f) SaveAll(f, 7, 8, 10, 11, 9, 12))
+                WithDialog(Sub(f)
+                               ' Parking goes only into parking versions, not into the detail version 9.
+                               Dim targets = DirectCast(DirectCast(Find(Of DataGridView)(f, "dgParkplatz").Columns("colNachVers"), DataGridViewComboBoxColumn).DataSource, DataTable)
+                               Assert.Equal({-1, 12}, targets.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("id"))))
+                               SaveAll(f, 7, 8, 10, 11, 9, 12)
+                           End Sub)
                 Assert.Equal(8, Messages.Count)
                 Assert.Equal({"c|11|2|0|012345-001-01-0001|0", "f|7|11|1|012345-001-01-0001|0", "f|8|12|3|012345-001-01-0002|0", "k|10|0|0|012345-001-01-0001K1|0",
                               "p|9|2|0|012345-001100|0", "p|9|2|0|012345-001101|0", "r|9|0|0|012345-001-01-00010001|0", "z|12|2|0|012345P7|0"},
                              Stock().Where(Function(r) r.Split("|"c)(1) >= 7 AndAlso Not r.StartsWith("v") AndAlso Not r.StartsWith("a")))
                 Assert.Equal(12, Rows("select * from t_fm_version").Length)
                 Assert.Equal(2, Rows("select * from t_fm_abteilung").Length)
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AVersionThatCannotBeMadeStopsTheCopyWithItsError()
+        TestHost.Run(
+            Sub()
+                WritePlan()
+                Dim before = Stock()
+                Db().ExcecuteNonQuery("alter table t_fm_version add constraint keine_neue check (false) not valid")
+                Try
+                    WithDialog(Sub(f) SaveAll(f, -1, -1, -1, -1, -1, -1))
+                Finally
+                    Db().ExcecuteNonQuery("alter table t_fm_version drop constraint keine_neue")
+                End Try
+                Assert.Equal({"Fehler beim Einfügen der Flächendaten"}, Messages)
+                Assert.Equal(before, Stock())
             End Sub)
     End Sub
 

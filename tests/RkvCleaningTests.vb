@@ -153,6 +153,28 @@ Public Class RkvCleaningTests
     End Sub
 
     <Fact>
+    Public Sub CleanupPreviewTellsWhenTheDatabaseCannotBeReached()
+        TestHost.Run(
+            Sub()
+                Dim frm = ExampleHost.Host.Start("RKV", "Host=localhost;Port=1;Database=rkv;Username=postgres", New TORTERIO.PlugInLib.User With {.ID = 7}, New TORTERIO.PlugInLib.SecurityPolicy With {.GroupLevel = 10, .AllowRead = True})
+                frm.Show()
+                Application.DoEvents()
+                Dim count As String = Nothing
+                OnOpen("FRKVClean",
+                       Sub(f)
+                           Find(Of TextBox)(f, "txtDWG_NAME").Text = "X:\Plan\*"
+                           Click(Find(Of Button)(f, "cmdPreview"))
+                           count = Find(Of Label)(f, "lblAnzahl").Text
+                       End Sub)
+
+                Click(Find(Of Button)(frm, "cmdRKVCleanUp"))
+
+                Assert.StartsWith("Fehler bei der Vorschau!", Messages.Last)
+                Assert.Equal("", count)
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub InvalidRkvIdsListsCurrentItemsNamingNoRoomAndNoNode()
         TestHost.Run(
             Sub()

@@ -113,7 +113,8 @@ Public Class RkvImportTests
                 NewFolders()
                 CurrentRows()
                 Directory.CreateDirectory(Path.Combine(Cad, "0002"))
-                Dim zip = Export("0002\EG.dwg;OG.dwg;UG.dwg;", TwoDrawings(), "dwg/UG.dwg")
+                File.WriteAllText(Path.Combine(Cad, "KG.dwg"), "alt")
+                Dim zip = Export("0002\EG.dwg;OG.dwg;UG.dwg;KG.dwg;", TwoDrawings(), "dwg/UG.dwg", "dwg/KG.dwg")
                 Dim today = Now.ToString("yyyyMMdd")
                 Dim frm = StartPlugIn()
                 Dim log As String = Nothing
@@ -126,16 +127,17 @@ Public Class RkvImportTests
                         loaded = Unpacked(tempFolders)
                         Assert.Equal({Dwf & "|Ja|" & DwfZiel}, Cells(Find(Of DataGridView)(f, "dgdwf"), "colDWFName", "colDWFVorh", "colZiel"))
                         Dim dgdwg = Find(Of DataGridView)(f, "dgdwg")
-                        Assert.Equal({"0002\EG.dwg|Ja|" & Cad & "\0002\EG.dwg", "OG.dwg|Ja|" & Cad & "\OG.dwg", "UG.dwg|Nein|K:\cad\UG.dwg"}, Cells(dgdwg, "colDWGName", "colDWGVorh", "colZielVorschlag"))
-                        ' All drawings taken over: EG into the folder of its suggestion, OG into the chosen folder, UG without a target.
+                        Assert.Equal({"0002\EG.dwg|Ja|" & Cad & "\0002\EG.dwg", "OG.dwg|Ja|" & Cad & "\OG.dwg", "UG.dwg|Nein|K:\cad\UG.dwg", "KG.dwg|Nein|K:\cad\KG.dwg"}, Cells(dgdwg, "colDWGName", "colDWGVorh", "colZielVorschlag"))
+                        ' All drawings but KG taken over: EG into the folder of its suggestion, OG into the chosen folder, UG without a target.
                         dgdwg.ContextMenuStrip.Items("cmnuAlle").PerformClick()
+                        dgdwg.Rows(3).Cells("colUebernahme").Value = False
                         dgdwg.Rows(0).Cells("colChk").Value = True
                         Choose(Cad)
                         ClickCell(dgdwg, "cmdDWGZuw", 1)
                         dgdwg.Rows(1).Selected = True
                         Answer(DialogResult.Yes)
                         dgdwg.ContextMenuStrip.Items("cmsDWGAuswahl").PerformClick()
-                        Assert.Equal({Cad, Cad, Cad}, Cells(dgdwg, "colZiel"))
+                        Assert.Equal({Cad, Cad, Cad, Cad}, Cells(dgdwg, "colZiel"))
                         dgdwg.Rows(0).Cells("colZiel").Value = DBNull.Value
                         dgdwg.Rows(2).Cells("colZiel").Value = DBNull.Value
                         OnOpen("FMeldungsFenster", Sub(m) log = m.Controls(0).Text)
@@ -154,8 +156,9 @@ Public Class RkvImportTests
                 Assert.StartsWith("000014_" & today, Path.GetFileName(history))
                 Assert.Equal("alt", File.ReadAllText(Path.Combine(history, Dwf)))
                 Assert.Equal("EG neu", File.ReadAllText(Path.Combine(Cad, "0002", "EG.dwg")))
-                Assert.Equal({Path.Combine(Cad, "0002"), Path.Combine(Cad, "OG.dwg")}, Directory.GetFileSystemEntries(Cad).OrderBy(Function(e) e))
+                Assert.Equal({Path.Combine(Cad, "0002"), Path.Combine(Cad, "KG.dwg"), Path.Combine(Cad, "OG.dwg")}, Directory.GetFileSystemEntries(Cad).OrderBy(Function(e) e))
                 Assert.Equal("OG neu", File.ReadAllText(Path.Combine(Cad, "OG.dwg")))
+                Assert.Equal("alt", File.ReadAllText(Path.Combine(Cad, "KG.dwg")))
                 ' Close deleted the unpacked export.
                 Assert.False(Directory.Exists(loaded))
                 ' Rows: the open rows of each exported drawing and trade are ended, the exported rows are current.
@@ -255,6 +258,35 @@ Public Class RkvImportTests
                 Assert.Equal("alt", File.ReadAllText(Path.Combine(DwfZiel, Dwf)))
                 Assert.Equal({Path.Combine(DwfZiel, Dwf)}, Directory.GetFileSystemEntries(DwfZiel))
                 Assert.Empty(Directory.GetFileSystemEntries(Cad))
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TwoDrawingsOfOneNameInTwoFoldersAreImported()
+        TestHost.Run(
+            Sub()
+                EmptyDatabase()
+                NewFolders()
+                Dim ds = Db()
+                ds.ExcecuteNonQuery("insert into rkv.t_items_area (dwg_name, gewerk_id) values (@a, 1), (@b, 1)", ds.GetNewParameter("@a", Cad & "\0001\EG.dwg"), ds.GetNewParameter("@b", Cad & "\0002\EG.dwg"))
+                Dim zip = Export("0001\EG.dwg;0002\EG.dwg;", TwoDrawings())
+                Dim frm = StartPlugIn()
+                OnOpen("FRKVImport",
+                    Sub(f)
+                        Choose(zip)
+                        Click(Find(Of Button)(f, "cmdFileAuswahl"))
+                        Find(Of CheckBox)(f, "chkCopyFiles").Checked = False
+                        Dim dgdwg = Find(Of DataGridView)(f, "dgdwg")
+                        dgdwg.ContextMenuStrip.Items("cmnuAlle").PerformClick()
+                        dgdwg.ContextMenuStrip.Items("cmnuAlleOrdner").PerformClick()
+                        OnOpen("FMeldungsFenster", Sub(m) Return)
+                        Click(Find(Of Button)(f, "cmdImportRKV"))
+                        Click(Find(Of Button)(f, "cmdClose"))
+                    End Sub)
+                Click(Find(Of Button)(frm, "cmdRkvImport"))
+
+                Assert.Equal({"Import erfolgreich abgeschlossen."}, Messages)
+                Assert.Equal(2, Rows("select id from rkv.t_items_area where hid is not null").Length)
             End Sub)
     End Sub
 

@@ -52,6 +52,9 @@ Public Class RoomCheckTests
                            seen.Add(Shown(dg, "colRKVID", "colWirtschaftskoerper", "colObjekt", "colGeschossbez"))
                            TypeFilter(f, "süd")
                            seen.Add(Shown(dg, "colRKVID"))
+                           ' [ and * stand for themselves.
+                           TypeFilter(f, "[süd*")
+                           Assert.Equal("Anzahl: 0", Find(Of Label)(f, "lbAnzahl").Text)
                            TypeFilter(f, "")
                            seen.Add(Shown(dg, "colRKVID"))
                            dg.Rows(0).Cells("colCheck").Value = True
@@ -186,7 +189,7 @@ Public Class RoomCheckTests
                        Sub(f)
                            Dim dg = Find(Of DataGridView)(f, "dgStammdaten")
                            Dim lb = Find(Of Label)(f, "lbAnzahl")
-                           For Each typed In {"nord", "099-0", "4", "4,0", "Suchtext hier eingeben...", "x"}
+                           For Each typed In {"nord", "099-0", "4", "4,0", "Suchtext hier eingeben...", "x", "0*1["}
                                TypeFilter(f, typed)
                                seen.Add(typed & ": " & String.Join(",", Shown(dg, "colRKVID")) & " " & lb.Text)
                            Next
@@ -199,7 +202,8 @@ Public Class RoomCheckTests
                               "4: 000014-001-O01 Anzahl: 1",
                               "4,0: 000099-001-E00 Anzahl: 1",
                               "Suchtext hier eingeben...: 000014-001-O01,000099-001-E00 Anzahl: 2",
-                              "x:  Anzahl: 0"}, seen)
+                              "x:  Anzahl: 0",
+                              "0*1[:  Anzahl: 0"}, seen)
             End Sub)
     End Sub
 

@@ -1,3 +1,5 @@
+Imports TORTERIO.PlugInLib
+
 Public Class StartTests
 
     <Fact>
@@ -28,6 +30,25 @@ Public Class StartTests
                 Dim mnsMain = Find(Of MenuStrip)(frm, "mnsMain")
                 Dim entries = mnsMain.Items.Cast(Of ToolStripItem).Concat(DirectCast(mnsMain.Items(0), ToolStripMenuItem).DropDownItems.Cast(Of ToolStripItem))
                 Assert.Single(entries, Function(i) i.Text = "RKV Import")
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AFailedStartIsShownAndKeepsTheRights()
+        TestHost.Run(
+            Sub()
+                EmptyDatabase()
+                ' The host names a data source that the plug-in's setting doesn't: the start fails.
+                For Each read In {True, False}
+                    Dim frm = ExampleHost.Host.Start("Anders", ConnectionString, New User With {.ID = 7, .Name = "Test"}, New SecurityPolicy With {.GroupLevel = 500, .AllowRead = read, .AllowWrite = True})
+                    frm.Show()
+                    Application.DoEvents()
+                    Dim plugIn = frm.Controls.OfType(Of GarlaRen.DraralioDataTools).Single
+                    Assert.Equal(read, plugIn.Enabled)
+                    If read Then Assert.False(Find(Of Button)(frm, "cmdRKVCleanUp").Enabled)
+                Next
+                Assert.Equal(2, Messages.Count)
+                Assert.All(Messages, Sub(m) Assert.StartsWith("Fehler beim Laden", m))
             End Sub)
     End Sub
 
