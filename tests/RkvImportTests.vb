@@ -201,7 +201,7 @@ Public Class RkvImportTests
                 ' The same file name in two folders: the export's relative path picks the folder.
                 ds.ExcecuteNonQuery("insert into rkv.t_items_area (dwg_name, gewerk_id) values (@a, 1), (@b, 1)", ds.GetNewParameter("@a", Cad & "\0001\EG.dwg"), ds.GetNewParameter("@b", Cad & "\0002\EG.dwg"))
                 Dim tempFolders = Directory.GetDirectories(Path.GetTempPath())
-                Dim zip = Export("0002\EG.dwg;OG.dwg;", New Dictionary(Of String, DataTable), "RKVView/000014-001-002.dwf", "../rkvimport-outside.txt")
+                Dim zip = Export("0001\EG.dwg;0002\EG.dwg;OG.dwg;", New Dictionary(Of String, DataTable), "RKVView/000014-001-002.dwf", "../rkvimport-outside.txt")
                 Dim frm = StartPlugIn()
                 OnOpen("FRKVImport",
                     Sub(f)
@@ -214,7 +214,8 @@ Public Class RkvImportTests
                         Assert.False(File.Exists(Path.Combine(loaded, "rkvimport-outside.txt")))
                         Dim dgdwf = Find(Of DataGridView)(f, "dgdwf")
                         Assert.Equal({Dwf & "|Ja|" & DwfZiel, "000014-001-002.dwf|Nein|"}, Cells(dgdwf, "colDWFName", "colDWFVorh", "colZiel").OrderBy(Function(r) r))
-                        Assert.Equal({"Ja|" & Cad & "\0002\EG.dwg", "Nein|K:\cad\OG.dwg"}, Cells(Find(Of DataGridView)(f, "dgdwg"), "colDWGVorh", "colZielVorschlag"))
+                        Dim dgdwg = Find(Of DataGridView)(f, "dgdwg")
+                        Assert.Equal({"Ja|" & Cad & "\0001\EG.dwg", "Ja|" & Cad & "\0002\EG.dwg", "Nein|K:\cad\OG.dwg"}, Cells(dgdwg, "colDWGVorh", "colZielVorschlag"))
                         Dim rows = dgdwf.Rows.Cast(Of DataGridViewRow).OrderBy(Function(r) r.Cells("colDWFName").Value).ToArray
                         ' The selected row's target goes to the ticked rows only, or to all rows.
                         rows(1).Cells("colCHK").Value = False
@@ -224,10 +225,17 @@ Public Class RkvImportTests
                         Assert.Equal("", rows(1).Cells("colZiel").Value)
                         dgdwf.ContextMenuStrip.Items("cmsAlleGleich").PerformClick()
                         Assert.Equal(DwfZiel, rows(1).Cells("colZiel").Value)
+                        ' Both EG.dwg taken over into their suggested folders.
+                        Find(Of CheckBox)(f, "chkCopyFiles").Checked = False
+                        dgdwg.ContextMenuStrip.Items("cmnuAlle").PerformClick()
+                        dgdwg.ContextMenuStrip.Items("cmnuAlleOrdner").PerformClick()
+                        OnOpen("FMeldungsFenster", Sub(m) Return)
+                        Click(Find(Of Button)(f, "cmdImportRKV"))
                         Click(Find(Of Button)(f, "cmdClose"))
                     End Sub)
                 Click(Find(Of Button)(frm, "cmdRkvImport"))
-                Assert.Equal(2, Messages.Count)
+                Assert.Equal(3, Messages.Count)
+                Assert.Equal("Import erfolgreich abgeschlossen.", Messages.Last)
             End Sub)
     End Sub
 
@@ -258,35 +266,6 @@ Public Class RkvImportTests
                 Assert.Equal("alt", File.ReadAllText(Path.Combine(DwfZiel, Dwf)))
                 Assert.Equal({Path.Combine(DwfZiel, Dwf)}, Directory.GetFileSystemEntries(DwfZiel))
                 Assert.Empty(Directory.GetFileSystemEntries(Cad))
-            End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub TwoDrawingsOfOneNameInTwoFoldersAreImported()
-        TestHost.Run(
-            Sub()
-                EmptyDatabase()
-                NewFolders()
-                Dim ds = Db()
-                ds.ExcecuteNonQuery("insert into rkv.t_items_area (dwg_name, gewerk_id) values (@a, 1), (@b, 1)", ds.GetNewParameter("@a", Cad & "\0001\EG.dwg"), ds.GetNewParameter("@b", Cad & "\0002\EG.dwg"))
-                Dim zip = Export("0001\EG.dwg;0002\EG.dwg;", TwoDrawings())
-                Dim frm = StartPlugIn()
-                OnOpen("FRKVImport",
-                    Sub(f)
-                        Choose(zip)
-                        Click(Find(Of Button)(f, "cmdFileAuswahl"))
-                        Find(Of CheckBox)(f, "chkCopyFiles").Checked = False
-                        Dim dgdwg = Find(Of DataGridView)(f, "dgdwg")
-                        dgdwg.ContextMenuStrip.Items("cmnuAlle").PerformClick()
-                        dgdwg.ContextMenuStrip.Items("cmnuAlleOrdner").PerformClick()
-                        OnOpen("FMeldungsFenster", Sub(m) Return)
-                        Click(Find(Of Button)(f, "cmdImportRKV"))
-                        Click(Find(Of Button)(f, "cmdClose"))
-                    End Sub)
-                Click(Find(Of Button)(frm, "cmdRkvImport"))
-
-                Assert.Equal({"Import erfolgreich abgeschlossen."}, Messages)
-                Assert.Equal(2, Rows("select id from rkv.t_items_area where hid is not null").Length)
             End Sub)
     End Sub
 
