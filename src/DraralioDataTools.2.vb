@@ -122,12 +122,11 @@ Partial Public Class DraralioDataTools
                 trans.Commit()
                 cmd.Transaction = Nothing
                 cmd.Dispose()
+                ' cnt holds only the rows removed by the usage filter plus those removed by staff
+                ' number, because each earlier ExecuteNonQuery overwrote it. Example: 500 inserted,
+                ' 120 filtered by usage and 4 by staff number gives 376.
+                lblInfo.Text = "Es wurden " & cntInsert - cnt & " Zeilen erfolgreich importiert. Dauer: " & Format(Microsoft.VisualBasic.Timer - start, "N2") & " Sekunden."
             End If
-            ' cnt holds only the rows removed by the usage filter plus those removed by staff
-            ' number, because each earlier ExecuteNonQuery overwrote it. Example: 500 inserted,
-            ' 120 filtered by usage and 4 by staff number gives 376. If the connection does not
-            ' open, both stay 0 and 0 rows are reported.
-            lblInfo.Text = "Es wurden " & cntInsert - cnt & " Zeilen erfolgreich importiert. Dauer: " & Format(Microsoft.VisualBasic.Timer - start, "N2") & " Sekunden."
         Catch ex As Exception
             ' A failing Rollback is swallowed so the message is still set. Finally re-enables the
             ' controls in every case, including when the connection did not open.
@@ -142,6 +141,10 @@ Partial Public Class DraralioDataTools
             If trans IsNot Nothing Then
                 trans.Dispose()
             End If
+            If cmd IsNot Nothing Then
+                cmd.Dispose()
+            End If
+            m_ds.CloseConnection()
             btUpdateInfoterminal.Enabled = True
             cmbGVersion.Enabled = True
             cmbGVersionBHLL.Enabled = True
@@ -202,12 +205,12 @@ Partial Public Class DraralioDataTools
                     cmd.CommandText = sql
                     cmd.ExecuteNonQuery()
                     cmd.Dispose()
+                    m_ds.CloseConnection()
+                    ' Reloads the combos because the source cost centre may no longer occur in
+                    ' t_fm_belegkosten and must drop out of the first list.
+                    FillKostenCombos()
+                    MsgBox("Kostenstellen erfolgreich geändert!", MsgBoxStyle.Information, "Kostenstellen ändern...")
                 End If
-                m_ds.CloseConnection()
-                ' Reloads the combos because the source cost centre may no longer occur in
-                ' t_fm_belegkosten and must drop out of the first list.
-                FillKostenCombos()
-                MsgBox("Kostenstellen erfolgreich geändert!", MsgBoxStyle.Information, "Kostenstellen ändern...")
             End If
         Catch ex As Exception
             MsgBox("Fehler beim Ändern der Kostenstellen!" & vbNewLine & ex.Message, MsgBoxStyle.Exclamation, "Kostenstellen ändern...")

@@ -130,9 +130,8 @@ Partial Public Class DraralioDataTools
     End Sub
 
     Private Sub KeyDownEvent(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        ' Alt+X toggles the otherwise hidden login report button. The mask ignores any further
-        ' modifier bits in KeyData.
-        If DirectCast(e.KeyData And (Keys.X Or Keys.Alt), Keys) = (Keys.X Or Keys.Alt) Then
+        ' Alt+X toggles the otherwise hidden login report button. Further modifiers are ignored.
+        If e.Alt AndAlso e.KeyCode = Keys.X Then
             If Me.cmdReportLogin.Visible Then
                 Me.cmdReportLogin.Visible = False
             Else

@@ -64,6 +64,7 @@ Partial Class FDokumenteVorhanden
         DataGridViewCellStyle1.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle1.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle1.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgStammdaten.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle1
         Me.dgStammdaten.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgStammdaten.ContextMenuStrip = Me.ContextMenuStrip1
         DataGridViewCellStyle2.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -73,6 +74,7 @@ Partial Class FDokumenteVorhanden
         DataGridViewCellStyle2.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle2.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle2.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgStammdaten.DefaultCellStyle = DataGridViewCellStyle2
         Me.dgStammdaten.EnableHeadersVisualStyles = False
         Me.dgStammdaten.Location = New System.Drawing.Point(4, 32)
         Me.dgStammdaten.Margin = New System.Windows.Forms.Padding(6, 0, 6, 0)
@@ -84,6 +86,7 @@ Partial Class FDokumenteVorhanden
         DataGridViewCellStyle3.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle3.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle3.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgStammdaten.RowHeadersDefaultCellStyle = DataGridViewCellStyle3
         Me.dgStammdaten.RowHeadersWidth = 25
         Me.dgStammdaten.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgStammdaten.ShowEditingIcon = False

@@ -199,6 +199,7 @@ Public Class FDokumenteVorhanden
                 Next
 
                 MsgBox("Dokumente erfolgreich verschoben", MsgBoxStyle.Information)
+                LoadDaten()
 
             End If
         Catch ex As Exception
@@ -266,7 +267,7 @@ Public Class FDokumenteVorhanden
 
                 Next
 
-                myString = myString.Trim(vbTab)
+                myString = myString.TrimEnd(vbTab)
                 ' Rows whose cells were all skipped or empty produce no line.
                 If myString.Length > 0 Then
                     myStrings.Add(myString)

@@ -65,6 +65,7 @@ Partial Class FDokumenteVorhandenNameLabel
         DataGridViewCellStyle12.SelectionBackColor = System.Drawing.Color.FromArgb(CType(CType(252, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(151, Byte), Integer))
         DataGridViewCellStyle12.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle12.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgStammdaten.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle12
         Me.dgStammdaten.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgStammdaten.ContextMenuStrip = Me.ContextMenuStrip1
         DataGridViewCellStyle13.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -74,6 +75,7 @@ Partial Class FDokumenteVorhandenNameLabel
         DataGridViewCellStyle13.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle13.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle13.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgStammdaten.DefaultCellStyle = DataGridViewCellStyle13
         Me.dgStammdaten.EnableHeadersVisualStyles = False
         Me.dgStammdaten.Location = New System.Drawing.Point(4, 32)
         Me.dgStammdaten.Margin = New System.Windows.Forms.Padding(6, 0, 6, 0)
@@ -85,6 +87,7 @@ Partial Class FDokumenteVorhandenNameLabel
         DataGridViewCellStyle11.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle11.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle11.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgStammdaten.RowHeadersDefaultCellStyle = DataGridViewCellStyle11
         Me.dgStammdaten.RowHeadersWidth = 25
         Me.dgStammdaten.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgStammdaten.ShowEditingIcon = False

@@ -180,8 +180,7 @@ Public Class FDokumenteVorhandenNameLabel
                         query &= "select * from t_doc_ext where docid=" & CLng(drv("docid")) & vbCrLf
                         m_ds.ExcecuteNonQuery(query)
                         ' Rows are deleted only after both copies succeed. An error stops the
-                        ' loop, leaving earlier rows moved and later rows untouched. The grid is
-                        ' not reloaded, so moved rows stay listed until Aktualisieren.
+                        ' loop, leaving earlier rows moved and later rows untouched.
                         Dim sSql As String = "delete from ixdoc where id=" & CLng(drv("docid")) & vbCrLf
                         m_ds.ExcecuteNonQuery(sSql)
                         sSql = "delete from t_doc_ext where docid=" & CLng(drv("docid")) & vbCrLf
@@ -189,6 +188,7 @@ Public Class FDokumenteVorhandenNameLabel
                     End If
                 Next
                 MsgBox("Dokumente erfolgreich verschoben", MsgBoxStyle.Information)
+                LoadDaten()
 
             End If
         Catch ex As Exception
@@ -236,7 +236,7 @@ Public Class FDokumenteVorhandenNameLabel
                 For Each columnKey As Integer In cells.Item(rowKey).Keys
                     singleLine &= cells.Item(rowKey).Item(columnKey) & vbTab
                 Next
-                singleLine = singleLine.Trim(vbTab)
+                singleLine = singleLine.TrimEnd(vbTab)
                 ' Rows that had only hidden or image cells selected produce no line.
                 If singleLine.Length > 0 Then
                     copyBuffer.Add(singleLine)

@@ -347,12 +347,11 @@ Public Class FFehlendeRaumzuweisung
 
     ''' <summary>
     ''' Filters once typing has paused for at least 100 ms. The stamp is cleared first so one burst
-    ''' of keys runs FillList only once. Milliseconds is the 0 to 999 part of the span, so 1,050 ms
-    ''' elapsed reads as 50.
+    ''' of keys runs FillList only once.
     ''' </summary>
     Private Sub OnTimer(ByVal sender As Object, ByVal e As EventArgs)
         If (m_lastKeytime.HasValue) Then
-            If ((Now - m_lastKeytime.Value).Milliseconds >= 100) Then
+            If ((Now - m_lastKeytime.Value).TotalMilliseconds >= 100) Then
                 m_lastKeytime = Nothing
                 Me.FillList(txtFilter.Text)
             End If

@@ -190,6 +190,7 @@ Partial Class FRKVClean
         Me.dgData.AllowUserToAddRows = False
         Me.dgData.AllowUserToDeleteRows = False
         DataGridViewCellStyle25.BackColor = System.Drawing.Color.FromArgb(CType(CType(253, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(223, Byte), Integer))
+        Me.dgData.AlternatingRowsDefaultCellStyle = DataGridViewCellStyle25
         Me.dgData.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
             Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
@@ -202,6 +203,7 @@ Partial Class FRKVClean
         DataGridViewCellStyle26.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle26.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle26.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgData.ColumnHeadersDefaultCellStyle = DataGridViewCellStyle26
         Me.dgData.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
         Me.dgData.DefaultCellBehavior = TORTERIO.ADGV.ADGVColumnHeaderCellBehavior.KeepVisualStyles
         DataGridViewCellStyle27.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleLeft
@@ -211,6 +213,7 @@ Partial Class FRKVClean
         DataGridViewCellStyle27.SelectionBackColor = System.Drawing.Color.Khaki
         DataGridViewCellStyle27.SelectionForeColor = System.Drawing.SystemColors.ControlText
         DataGridViewCellStyle27.WrapMode = System.Windows.Forms.DataGridViewTriState.[False]
+        Me.dgData.DefaultCellStyle = DataGridViewCellStyle27
         Me.dgData.DefaultDateTimeGrouping = TORTERIO.ADGV.ADGVFilterMenuDateTimeGrouping.YMD
         Me.dgData.EnableHeadersVisualStyles = False
         Me.dgData.Location = New System.Drawing.Point(12, 139)
@@ -224,6 +227,7 @@ Partial Class FRKVClean
         DataGridViewCellStyle28.SelectionBackColor = System.Drawing.SystemColors.Highlight
         DataGridViewCellStyle28.SelectionForeColor = System.Drawing.SystemColors.HighlightText
         DataGridViewCellStyle28.WrapMode = System.Windows.Forms.DataGridViewTriState.[True]
+        Me.dgData.RowHeadersDefaultCellStyle = DataGridViewCellStyle28
         Me.dgData.RowHeadersWidth = 25
         Me.dgData.SelectionMode = System.Windows.Forms.DataGridViewSelectionMode.FullRowSelect
         Me.dgData.Size = New System.Drawing.Size(699, 260)

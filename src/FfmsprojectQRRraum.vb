@@ -179,7 +179,7 @@ Public Class FfmsprojectQRRraum
         If Not m_lastKeytime.HasValue Then Exit Sub
 
         ' ''Only fire if last key was pressed more than 0.1 seconds ago
-        If (DateAndTime.Now - m_lastKeytime.Value).Milliseconds >= 100 Then
+        If (DateAndTime.Now - m_lastKeytime.Value).TotalMilliseconds >= 100 Then
             ' Clearing the time before filtering makes one burst of keys trigger a single
             ' FillList; further ticks exit until the next key press.
             m_lastKeytime = Nothing
