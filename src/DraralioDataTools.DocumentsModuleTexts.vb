@@ -6,7 +6,7 @@ Imports TORTERIO.XMLStructure
 Partial Public Class DraralioDataTools
     Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
-    Private Sub cmdDokumenteBereinigen_Click_1(sender As Object, e As EventArgs) Handles cmdDokumenteBereinigen.Click
+    Private Sub cmdDokumenteBereinigen_Click(sender As Object, e As EventArgs) Handles cmdDokumenteBereinigen.Click
         Try
             Dim query As String = "select ixdoc.id,ixDoc.Path + '\' + ixDoc.Name + '.' + ixDoc.ext as pfad,ixdoc.path+ '.'+ ixdoc.ext as pfadnein,'' as vorhanden,ixdoc.id as docid" & vbNewLine &
             "from ixDoc "

@@ -16,7 +16,7 @@ Partial Public Class DraralioDataTools
 
     'Wird vom Windows Form-Designer benötigt.
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles cmdReportAufzugProzesse.Click
+    Private Sub cmdReportAufzugProzesse_Click(sender As Object, e As EventArgs) Handles cmdReportAufzugProzesse.Click
         Try
             Dim xl = CreateObject("Excel.Application")
             xl.Visible = True
@@ -166,7 +166,7 @@ Partial Public Class DraralioDataTools
         End If
     End Sub
 
-    Private Sub bRKVImport_Click_1(sender As Object, e As EventArgs) Handles bRKVImport.Click
+    Private Sub bRKVImport_Click(sender As Object, e As EventArgs) Handles bRKVImport.Click
         Dim frmImport As New FRKVImport(m_ds, Me.m_PluginManager) With {
             .StartPosition = FormStartPosition.CenterParent
         }
@@ -182,7 +182,7 @@ Partial Public Class DraralioDataTools
                 Dim mnsMain As MenuStrip = DirectCast(PlugInManager.ExtensionPoints.Item(ExtensionPoints.RKVView_MainMenu), MenuStrip)
                 tsmiRkvImport = New ToolStripMenuItem("RKV Import")
                 tsmiRkvImport.Name = "tsmiRkvImport"
-                AddHandler tsmiRkvImport.Click, AddressOf bRKVImport_Click_1
+                AddHandler tsmiRkvImport.Click, AddressOf bRKVImport_Click
                 Try
                     ' If "tssFirstSpliiter" is missing, IndexOfKey returns -1 and Insert
                     ' throws. The same happens if the first item is not a ToolStripMenuItem.

@@ -259,7 +259,7 @@ Public Class FFehlendeRaumzuweisung
     ''' list, and single quotes are doubled so an ID stays one literal. Example: A and O'B give
     ''' 'A','O''B'.
     ''' </summary>
-    Private Sub cmdSave_Click(sender As Object, e As EventArgs) Handles cmdDel.Click
+    Private Sub cmdDel_Click(sender As Object, e As EventArgs) Handles cmdDel.Click
         Try
             Dim rkv_id As String = ""
             Dim sqlStr As String = ""
@@ -340,7 +340,7 @@ Public Class FFehlendeRaumzuweisung
     ''' KeyDown fires before the character reaches the text box. Only the time is stamped here, and
     ''' OnTimer reads the finished text on a later tick.
     ''' </summary>
-    Private Sub tbSearch_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtFilter.KeyDown
+    Private Sub txtFilter_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtFilter.KeyDown
         txtFilter.ForeColor = Color.Black
         m_lastKeytime = Now
     End Sub

@@ -25,7 +25,7 @@ Public Class FProjectTrans
         m_datasource = ds
     End Sub
 
-    Private Sub FRKVClean_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FProjectTrans_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
     End Sub
 

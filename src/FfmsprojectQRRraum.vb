@@ -169,7 +169,7 @@ Public Class FfmsprojectQRRraum
 
 
 #Region "Filter"
-    Private Sub tbSearch_KeyDown(sender As Object, e As KeyEventArgs) Handles txtFilter.KeyDown
+    Private Sub txtFilter_KeyDown(sender As Object, e As KeyEventArgs) Handles txtFilter.KeyDown
         txtFilter.ForeColor = Color.Black
         m_lastKeytime = DateAndTime.Now
     End Sub
