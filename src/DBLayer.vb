@@ -62,10 +62,9 @@ Public Class DBLayer
 
             Dim NeueVersion As Boolean = False
 
-            ' VersID is an Integer, so the "-1" literal is converted to a number before the
-            ' comparison. -1 means create a new version; any other value means reuse that
-            ' version after deleting its area rows.
-            If VersID = "-1" Then
+            ' -1 means create a new version; any other value means reuse that version after
+            ' deleting its area rows.
+            If VersID = -1 Then
                 VersID = InsertVersion(ds, RKVIDNeu, BerID, UserID, RKVIDQuelle)
                 NeueVersion = True
             Else
@@ -108,7 +107,7 @@ Public Class DBLayer
         Try
             Dim NeueVersion As Boolean = False
 
-            If VersID = "-1" Then
+            If VersID = -1 Then
                 VersID = InsertVersion(ds, RKVIDNeu, 2, UserID, RKVIDAlt)
                 NeueVersion = True
 
@@ -186,8 +185,8 @@ Public Class DBLayer
             ' When the caller has no version, tInsVersionID decides the outcome. A value other
             ' than -1 reuses the version just created by InsertDetailbelegung, and only -1
             ' creates a separate one.
-            If VersID = "-1" Then
-                If tInsVersionID = "-1" Then
+            If VersID = -1 Then
+                If tInsVersionID = -1 Then
                     VersID = InsertVersion(ds, RKVIDNeu, 2, UserID, RKVIDAlt)
                 Else
                     VersID = tInsVersionID
@@ -235,7 +234,7 @@ Public Class DBLayer
 
             Dim NeueVersion As Boolean = False
 
-            If VersID = "-1" Then
+            If VersID = -1 Then
                 VersID = InsertVersion(ds, RKVIDNeu, 4, UserID, RKVIDQuelle)
                 NeueVersion = True
             Else
@@ -277,7 +276,7 @@ Public Class DBLayer
 
             Dim NeueVersion As Boolean = False
 
-            If VersID = "-1" Then
+            If VersID = -1 Then
                 VersID = InsertVersion(ds, RKVIDNeu, 5, UserID, RKVIDQuelle)
                 NeueVersion = True
             Else
@@ -324,7 +323,7 @@ Public Class DBLayer
             Dim AbteilungsID As String = ""
             Dim NeueVersion As Boolean = False
 
-            If VersID = "-1" Then
+            If VersID = -1 Then
                 VersID = InsertVersion(ds, RKVIDNeu, 6, UserId, RKVIDAlt)
                 NeueVersion = True
             Else
@@ -630,7 +629,7 @@ Public Class DBLayer
     ''' </summary>
     Public Shared Function PlanungsID2BestandsID(PlanungsID As String, BestandsID As String, RKVID As String) As String
         Try
-            Return RKVID.ToString.Replace(PlanungsID, BestandsID)
+            Return RKVID.Replace(PlanungsID, BestandsID)
         Catch ex As Exception
             TORTERIO.LogHandler.ShowError(GetType(DBLayer), "Fehler beim Umwandeln von Palnungs- auf BestandsID", ex)
         End Try

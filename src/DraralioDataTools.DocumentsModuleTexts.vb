@@ -251,7 +251,7 @@ Partial Public Class DraralioDataTools
                     tbFehler.Text = ""
                     m_dt_ordner.Clear()
                     Dim test As String()
-                    test = cmbKat.Text.ToString.Split("/")
+                    test = cmbKat.Text.Split("/")
                     ' This is the text after the first "/" of the "category / catdir" display. It
                     ' assumes the category name itself contains no "/".
                     m_CatDir = test(1).ToUpper.TrimStart(" ")

@@ -53,7 +53,7 @@ Partial Public Class DraralioDataTools
                 cmd.CommandText = My.Resources.sqlFillInfo2.Replace("@objid", "000004-001") 'PSV
                 cnt = cmd.ExecuteNonQuery()
 
-                Dim strInsertCmd As String = "" '
+                Dim strInsertCmd As String
                 ' The RIGHT JOIN keeps every room whose RKV_ID starts with the prefix, with the
                 ' staff columns NULL where the staging table has no entry. A room with several
                 ' staging rows yields one row per entry.
@@ -63,7 +63,6 @@ Partial Public Class DraralioDataTools
                 cmd.CommandText = strInsertCmd
                 cntInsert = cmd.ExecuteNonQuery() 'INSTI
 
-                strInsertCmd = "" '
                 strInsertCmd = "INSERT INTO T_INFOTERMINAL (RAUM_ID, TUERSNR, RAUMBUCHNUMMER, AKGRK,ATITK, VNAM, FNAM, PNR, LIEGOBJ, Abteilung_Kurzbezeichnung,Abteilung_Langbezeichnung, Raumnutzung)"
                 strInsertCmd = strInsertCmd & "SELECT QRR_RAUM.RKV_ID AS RAUM_ID, QRR_RAUM.TUERSNR, QRR_RAUM.RAUMBUCHNUMMER, t_infoterminal2.AKGRK, t_infoterminal2.ATITK, t_infoterminal2.VNAM, t_infoterminal2.FNAM, t_infoterminal2.PNR, t_infoterminal2.LIEGOBJ, t_infoterminal2.[Abteilung_Kurzbezeichnung], "
                 strInsertCmd = strInsertCmd & "Replace(t_infoterminal2.[Abteilung_Langbezeichnung],'<BR>',' ') AS Abteilung_Langbezeichnung, QRR_RAUM.NUTZUNG AS Raumnutzung FROM t_infoterminal2 RIGHT JOIN QRR_RAUM ON t_infoterminal2.RAUM_ID = QRR_RAUM.RKV_ID WHERE (QRR_RAUM.RKV_ID Like '000004-001%')"

@@ -14,21 +14,16 @@ Imports System.Data.Common
 Partial Public Class DraralioDataTools
     Inherits TORTERIO.PlugInLib.AbstractPlugInUC
 
-    'Wird vom Windows Form-Designer benötigt.
-
     Private Sub cmdReportAufzugProzesse_Click(sender As Object, e As EventArgs) Handles cmdReportAufzugProzesse.Click
         Try
             Dim xl = CreateObject("Excel.Application")
             xl.Visible = True
             xl.Workbooks.Add()
-            Dim first = xl.Workbooks(1)
             Dim sheet = xl.Worksheets(1)
-            Dim cell = sheet.Range("A1")
             ' The A1:Z1000 block is read back as a 1-based 1000 x 26 array, so the report fits
             ' a header row plus at most 999 data rows in columns A to Z. A further row raises
             ' an index error, which ends in the catch below.
-            Dim arr As Array = sheet.UsedRange.Value2
-            arr = sheet.Range("A1:Z1000").Value2
+            Dim arr As Array = sheet.Range("A1:Z1000").Value2
             Dim row As Integer
             row = 1
             Dim col As Integer
@@ -88,7 +83,7 @@ Partial Public Class DraralioDataTools
 
                     ' Entries look like "ident (Dstnrzk)," and the final comma is trimmed. The
                     ' cell is empty when no PNR resolves to a person.
-                    arr(row, col) = sParam.ToString.TrimEnd(",")
+                    arr(row, col) = sParam.TrimEnd(",")
                     col += 1
 
                     row += 1
@@ -236,12 +231,12 @@ Partial Public Class DraralioDataTools
                     ' A line starting with four digits, a hyphen and six digits opens a
                     ' material slip. The following lines belong to it up to the "Summe
                     ' Materialschein:" line.
-                    If line.ToString <> String.Empty AndAlso line.Length >= 11 AndAlso line.Substring(0, 11) Like "####-######" Then
+                    If line <> String.Empty AndAlso line.Length >= 11 AndAlso line.Substring(0, 11) Like "####-######" Then
                         Dim atvnr As String = line.Substring(0, 11)
                         Dim toadd As New List(Of DataRow)
                         For j As Integer = i + 1 To myLines.Length - 1
                             Dim sub_myLine As String = myLines(j)
-                            If sub_myLine.ToString <> String.Empty Then
+                            If sub_myLine <> String.Empty Then
                                 If sub_myLine.StartsWith("Summe Materialschein:") Then
                                     Dim materialsumme As String() = sub_myLine.Split(vbTab)
                                     ' The slip total is the last tab-separated field of the

@@ -30,7 +30,7 @@ Partial Public Class DraralioDataTools
     ''' <summary>
     ''' Value for Alt+X keys
     ''' </summary>
-    Private Const Alt_X As Integer = 262232
+    Private Const Alt_X As Integer = Keys.Alt Or Keys.X
 
     Private m_RkvImportRegisterd As Boolean = False
 

@@ -64,7 +64,6 @@ Public Class FAuswertungLogin
             oSheet = oBook.Worksheets(1)
 
             Dim ArData1 As Array
-            ArData1 = oSheet.UsedRange.Value
 
             Dim sql As String = ""
             sql &= " select   COUNT(*) as cnt,[uid] / ((((utc_bin - (datename(ss,[date]) * 64) - datename(minute,[date])) / 4096) +7 ) * 73) as userid" & vbNewLine

@@ -104,8 +104,6 @@ Public Class FProjekt2Bestand
 
     Private Sub LoadVersionsCombos()
         Try
-            Dim dtTmp As New DataTable
-
             FillCombo(m_ds, cmbGrobVon, cmbGrobNach, 1, cmbProjektsplaene.SelectedValue, cmbLiegenschaft.SelectedValue)
             FillCombo(m_ds, cmbFlaecheVon, cmbFlaecheNach, 3, cmbProjektsplaene.SelectedValue, cmbLiegenschaft.SelectedValue)
             FillCombo(m_ds, cmbKostenVon, cmbKostenNach, 4, cmbProjektsplaene.SelectedValue, cmbLiegenschaft.SelectedValue)
@@ -124,7 +122,7 @@ Public Class FProjekt2Bestand
     Private Sub FillCombo(ByVal ds As TORTERIO.XMLStructure.TORTERIODataSource, cmbVon As ComboBox, cmbNach As ComboBox, ByVal berid As Integer, rkvidProjekt As String, RkvIDLieg As String)
         Try
             Dim sql As String
-            Dim dtTmp As New DataTable
+            Dim dtTmp As DataTable
 
             ' Source versions must have the plan key in the first six characters of rkv_id. Stock
             ' versions get " (Bestand)" appended, and every name ends with its id so equal names

@@ -129,7 +129,7 @@ Public Class FRKVImport
                         'File
                         For Each str As String In dir
                             If dgr.Cells("colZiel").Value <> String.Empty Then
-                                Dim tDest As String = dgr.Cells("colZiel").Value & "\" & System.IO.Path.GetFileName(str).ToString()
+                                Dim tDest As String = dgr.Cells("colZiel").Value & "\" & System.IO.Path.GetFileName(str)
                                 If File.Exists(tDest) Then
                                     File.Delete(tDest)
                                 End If
@@ -214,7 +214,7 @@ Public Class FRKVImport
                 'wenn geom nicht historisiert
                 If Not tTableName = RKV_GEOM_TABLE Then
                     For Each snam As String In dicGewerkIDDWGNAME.Keys
-                        Dim tGewerkIDDWGNAME() As String = snam.ToString.Split("|")
+                        Dim tGewerkIDDWGNAME() As String = snam.Split("|")
                         Dim tHistoryStatement As String = "UPDATE " & tTableName & " Set END_DATE='" & Now.ToString("yyyyMMdd") & "' WHERE IsNull(END_DATE,'')=''" & vbNewLine
 
                         If chkFilename.Checked Then
@@ -556,7 +556,7 @@ Public Class FRKVImport
             Dim txtDWGFilesRel As String = dsExportinfo.Tables(0).Rows(0)("DWGFilesRel")
             If Not txtDWGFilesRel = String.Empty Then
                 txtDWGFilesRel = txtDWGFilesRel.TrimEnd(";")
-                Dim dwgFiles() As String = txtDWGFilesRel.ToString.Split(";")
+                Dim dwgFiles() As String = txtDWGFilesRel.Split(";")
                 Dim tDTDWGFiles As New DataTable
                 tDTDWGFiles.Columns.Add("dwgname")
                 tDTDWGFiles.Columns.Add("pfadvorh")
@@ -568,9 +568,9 @@ Public Class FRKVImport
                 'Liste der DWGFiles
                 For Each s As String In dwgFiles
                     Dim dr As DataRow = tDTDWGFiles.NewRow
-                    dr.Item("dwgname") = s.ToString
+                    dr.Item("dwgname") = s
 
-                    Dim Dwgnam() As String = s.ToString().Split("\")
+                    Dim Dwgnam() As String = s.Split("\")
                     Dim tFilenamedwg As String = Dwgnam(Dwgnam.Length() - 1)
                     'test komplette pfad(mit datei+endung)
                     Dim txtSQL As String = "select  distinct  dwg_name from t_items_area where dwg_name like '%\" & s.Replace("'", "''") & "' and end_date is null"
@@ -677,7 +677,6 @@ Public Class FRKVImport
     Private Sub dgdwf_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgdwf.CellContentClick
         Try
             If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
-                Dim dr As DataGridViewRow = dgdwf.Rows.Item(e.RowIndex)
                 If dgdwf.Columns(e.ColumnIndex).Name = "cmdZuw" Then
                     Dim fb As New FolderBrowserDialog
                     If fb.ShowDialog() = DialogResult.OK Then dgdwf.Rows(e.RowIndex).Cells("colZiel").Value = fb.SelectedPath
@@ -714,7 +713,6 @@ Public Class FRKVImport
     Private Sub dgdwg_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgdwg.CellContentClick
         Try
             If e.RowIndex >= 0 AndAlso e.ColumnIndex >= 0 Then
-                Dim dr As DataGridViewRow = dgdwg.Rows.Item(e.RowIndex)
                 If dgdwg.Columns(e.ColumnIndex).Name = "cmdDWGZuw" Then
                     Dim fb As New FolderBrowserDialog
                     If fb.ShowDialog() = DialogResult.OK Then dgdwg.Rows(e.RowIndex).Cells("colZiel").Value = fb.SelectedPath

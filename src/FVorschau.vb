@@ -6,8 +6,7 @@ Public Class FVorschau
 
         ' Fügen Sie Initialisierungen nach dem InitializeComponent()-Aufruf hinzu.
         dgVorschaue.DataSource = dt
-        ' Beschreibung must not be Nothing, because calling ToString on it throws.
-        lbVorschau.Text = Beschreibung.ToString()
+        lbVorschau.Text = Beschreibung
     End Sub
 
     Private Sub cmdClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClose.Click

@@ -31,22 +31,14 @@ Namespace ExcelStandIn
 
     Public Class Workbooks
         Private ReadOnly m_App As Application
-        Private ReadOnly m_Books As New List(Of Workbook)
 
         Friend Sub New(app As Application)
             m_App = app
         End Sub
 
-        Default Public ReadOnly Property Item(index As Integer) As Workbook
-            Get
-                Return m_Books(index - 1)
-            End Get
-        End Property
-
         ''' <summary>A new workbook with one empty sheet "Tabelle1".</summary>
         Public Function Add() As Workbook
             Dim book As New Workbook(Application.NextBookName)
-            m_Books.Add(book)
             m_App.ActiveWorkbook = book
             Return book
         End Function
@@ -111,15 +103,6 @@ Namespace ExcelStandIn
         Public Function Columns(address As String) As Range
             Return Range(address)
         End Function
-
-        ''' <summary>From the first to the last filled cell; A1 on an empty sheet.</summary>
-        Public ReadOnly Property UsedRange As Range
-            Get
-                If Cells.Count = 0 Then Return New Range(Me, 1, 1, 1, 1)
-                Return New Range(Me, Cells.Keys.Min(Function(k) k.Item1), Cells.Keys.Min(Function(k) k.Item2),
-                                 Cells.Keys.Max(Function(k) k.Item1), Cells.Keys.Max(Function(k) k.Item2))
-            End Get
-        End Property
 
         Private Shared Function ColumnNumber(letters As String) As Integer
             Dim n As Integer = 0
