@@ -442,11 +442,11 @@ Public Class DBLayer
     ''' </summary>
     Public Shared Function AbteilungVorhanden(ds As TORTERIODataSource, RKVIDNeu As String, AbtIDAlt As String) As DataTable
         Try
-            Dim j As String
+            Dim query As String
             Dim dr As DataRow
 
-            j = "Select * from t_fm_abteilung where id=" & AbtIDAlt
-            Dim DT As DataTable = ds.RunQuery(j)
+            query = "Select * from t_fm_abteilung where id=" & AbtIDAlt
+            Dim DT As DataTable = ds.RunQuery(query)
             If DT.Rows.Count > 0 Then
                 dr = DT.Rows(0)
                 Dim s As String = "select id from t_fm_abteilung where rkv_id ='" & RKVIDNeu.Replace("'", "''") & "'" & vbCrLf

@@ -61,8 +61,8 @@ Partial Public Class DraralioDataTools
 
     Private Sub LoadComboModule()
         Try
-            Dim m_query As String = "select distinct modulname from t_fm_modul_beschreibungen order by modulname"
-            Dim dt As DataTable = m_ds.RunQuery(m_query)
+            Dim query As String = "select distinct modulname from t_fm_modul_beschreibungen order by modulname"
+            Dim dt As DataTable = m_ds.RunQuery(query)
             cbModulnamen.DisplayMember = "modulname"
             cbModulnamen.ValueMember = "modulname"
             cbModulnamen.DataSource = dt
@@ -210,8 +210,8 @@ Partial Public Class DraralioDataTools
     Private Sub LoadComboKat()
         Try
             ' cmdRefresh reads the catalog folder back out of this display text.
-            Dim m_query As String = "select *,category + ' / ' + catdir as catdisplay  from t_doc_cat order by catdir"
-            Dim dt As DataTable = m_ds.RunQuery(m_query)
+            Dim query As String = "select *,category + ' / ' + catdir as catdisplay  from t_doc_cat order by catdir"
+            Dim dt As DataTable = m_ds.RunQuery(query)
             FMCommon.InsertLeerzeileToDatatable(dt, "categoryid", "catdisplay", "Bitte wählen")
             cmbKat.DisplayMember = "catdisplay"
             cmbKat.ValueMember = "categoryid"
@@ -250,11 +250,11 @@ Partial Public Class DraralioDataTools
                 If tbNeuerWert.Text <> String.Empty Then
                     tbFehler.Text = ""
                     m_dt_ordner.Clear()
-                    Dim test As String()
-                    test = cmbKat.Text.Split("/")
+                    Dim teile As String()
+                    teile = cmbKat.Text.Split("/")
                     ' This is the text after the first "/" of the "category / catdir" display. It
                     ' assumes the category name itself contains no "/".
-                    m_CatDir = test(1).ToUpper.TrimStart(" ")
+                    m_CatDir = teile(1).ToUpper.TrimStart(" ")
                     ' The aliases match the grid's bound columns; name, ext, id and path from
                     ' ixdoc are needed later for the move.
                     Dim query As String = "select path as oldvalue,'' as newvalue,0 as fehler,* from ixdoc where id in (select docid from t_doc_ext where categoryid=" & cmbKat.SelectedValue & " )"
@@ -402,10 +402,10 @@ Partial Public Class DraralioDataTools
         Try
 
             If MsgBox("starten", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
-                Dim m_query As String
-                m_query = "select * from ixdoc where id in (select docid from t_doc_ext where categoryid=9)" & vbNewLine &
+                Dim query As String
+                query = "select * from ixdoc where id in (select docid from t_doc_ext where categoryid=9)" & vbNewLine &
                     "and Path like '\\cadhost.example\cad%'"
-                Dim dt As DataTable = m_ds.RunQuery(m_query)
+                Dim dt As DataTable = m_ds.RunQuery(query)
                 For Each dr As DataRow In dt.Rows
                     Dim updatemanager As InsertUpateManager
                     updatemanager = New InsertUpateManager(m_ds, "ixdoc")

@@ -212,20 +212,20 @@ Partial Public Class DraralioDataTools
                     .NumberDecimalSeparator = ",",
                     .NumberGroupSeparator = "."
                 }
-                Dim aryMaterial As New DataTable("T_PVADW_ACCOUNTING")
-                aryMaterial.Columns.Add("ATV_NR", GetType(String))
-                aryMaterial.Columns.Add("BELEG_NR", GetType(String))
-                aryMaterial.Columns.Add("BUCH_DAT", GetType(Date))
-                aryMaterial.Columns.Add("POS_NR", GetType(String))
-                aryMaterial.Columns.Add("BWA", GetType(String))
-                aryMaterial.Columns.Add("MAT_NR", GetType(String))
-                aryMaterial.Columns.Add("TEXT", GetType(String))
-                aryMaterial.Columns.Add("EMPF", GetType(String))
-                aryMaterial.Columns.Add("KOSTEN_ID", GetType(String))
-                aryMaterial.Columns.Add("MENGE", GetType(Decimal))
-                aryMaterial.Columns.Add("MENGE_EH", GetType(String))
-                aryMaterial.Columns.Add("BETRAG", GetType(Decimal))
-                aryMaterial.Columns.Add("SUMME_MAT", GetType(Decimal))
+                Dim tblMaterial As New DataTable("T_PVADW_ACCOUNTING")
+                tblMaterial.Columns.Add("ATV_NR", GetType(String))
+                tblMaterial.Columns.Add("BELEG_NR", GetType(String))
+                tblMaterial.Columns.Add("BUCH_DAT", GetType(Date))
+                tblMaterial.Columns.Add("POS_NR", GetType(String))
+                tblMaterial.Columns.Add("BWA", GetType(String))
+                tblMaterial.Columns.Add("MAT_NR", GetType(String))
+                tblMaterial.Columns.Add("TEXT", GetType(String))
+                tblMaterial.Columns.Add("EMPF", GetType(String))
+                tblMaterial.Columns.Add("KOSTEN_ID", GetType(String))
+                tblMaterial.Columns.Add("MENGE", GetType(Decimal))
+                tblMaterial.Columns.Add("MENGE_EH", GetType(String))
+                tblMaterial.Columns.Add("BETRAG", GetType(Decimal))
+                tblMaterial.Columns.Add("SUMME_MAT", GetType(Decimal))
                 For i As Integer = 0 To myLines.Length - 1
                     Dim line As String = myLines(i)
                     ' A line starting with four digits, a hyphen and six digits opens a
@@ -258,7 +258,7 @@ Partial Public Class DraralioDataTools
                                     ' silently ignored.
                                     Dim arr As String() = sub_myLine.Replace(vbTab & vbTab, vbTab).Split(vbTab)
                                     If arr.Length = 11 Then
-                                        Dim row As DataRow = aryMaterial.NewRow
+                                        Dim row As DataRow = tblMaterial.NewRow
                                         row("ATV_NR") = atvnr
                                         row("BELEG_NR") = arr(0)
                                         ' A malformed date or number throws here. All parsing
@@ -274,7 +274,7 @@ Partial Public Class DraralioDataTools
                                         row("MENGE") = Decimal.Parse(arr(8).Trim, numberFormat)
                                         row("MENGE_EH") = arr(9)
                                         row("BETRAG") = Decimal.Parse(arr(10).Trim, numberFormat)
-                                        aryMaterial.Rows.Add(row)
+                                        tblMaterial.Rows.Add(row)
                                         toadd.Add(row)
                                     End If
                                 End If
@@ -285,7 +285,7 @@ Partial Public Class DraralioDataTools
                 ' Inserts and the stored procedure share one transaction, so either the whole
                 ' file is applied or none of it is.
                 m_ds.BeginTransaction()
-                For Each dr As DataRow In aryMaterial.Rows
+                For Each dr As DataRow In tblMaterial.Rows
                     ' A booking counts as already present when document number, position and
                     ' booking date all match. Such rows are skipped rather than updated.
                     If Not CheckRowExistsMaterial(dr("BELEG_NR").ToString, dr("POS_NR").ToString, dr("BUCH_DAT")) Then

@@ -20,7 +20,7 @@ Public Class FAuswertungLogin
 
     End Sub
 
-    Private Sub FLoad(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub FAuswertungLogin_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
 
         Try
@@ -199,18 +199,18 @@ Public Class FAuswertungLogin
 
             Index = 2
 
-            Dim GefdahtenDicAlt As New Dictionary(Of Integer, String)
+            Dim gefAlt As New Dictionary(Of Integer, String)
 
 
             For Each dr As DataRow In dt.Rows
 
                 For i As Integer = 0 To dr("cnt")
-                    If GefdahtenDicAlt.ContainsKey(i) Then
-                        Dim int As Integer = GefdahtenDicAlt(i)
-                        GefdahtenDicAlt.Remove(i)
-                        GefdahtenDicAlt.Add(i, int + 1)
+                    If gefAlt.ContainsKey(i) Then
+                        Dim int As Integer = gefAlt(i)
+                        gefAlt.Remove(i)
+                        gefAlt.Add(i, int + 1)
                     Else
-                        GefdahtenDicAlt.Add(i, 1)
+                        gefAlt.Add(i, 1)
                     End If
 
                 Next
@@ -231,25 +231,25 @@ Public Class FAuswertungLogin
     Private Sub btn_Excel_Auswertung_Click(sender As Object, e As EventArgs) Handles btn_Excel_Auswertung.Click
 
         Dim folderDlg As New FolderBrowserDialog
-        Dim foldername As String = ""
+        Dim exportFile As String = ""
         Dim ok As Boolean = True
         folderDlg.ShowNewFolderButton = True
         ' Show the FolderBrowserDialog.
         If (folderDlg.ShowDialog() = DialogResult.OK) Then
             ' The file name holds today's date, so a second export on the same day hits the
             ' overwrite prompt.
-            foldername = IO.Path.Combine(folderDlg.SelectedPath, "Datenverwaltung_Auswertung" & Now.ToString("yyyyMMdd") & ".xlsx")
+            exportFile = IO.Path.Combine(folderDlg.SelectedPath, "Datenverwaltung_Auswertung" & Now.ToString("yyyyMMdd") & ".xlsx")
         End If
 
-        If foldername <> String.Empty Then
+        If exportFile <> String.Empty Then
 
-            If System.IO.File.Exists(foldername) Then
+            If System.IO.File.Exists(exportFile) Then
 
                 Dim res As MsgBoxResult = MsgBox("Datei ist bereits vorhanden!" & vbNewLine & "Wollen Sie die Datei überschreiben?", MsgBoxStyle.Information + MsgBoxStyle.YesNo)
                 If res = MsgBoxResult.Yes Then
                     ' The existing file is deleted before the export is written. Choosing No skips
                     ' the export completely.
-                    System.IO.File.Delete(foldername)
+                    System.IO.File.Delete(exportFile)
                 Else
                     ok = False
                     MsgBox("Excel-Tabelle wurde nicht erstellt!")
@@ -279,7 +279,7 @@ Public Class FAuswertungLogin
 
 
                     Dim ConfigExcel As New BLL.Report.ExcelReportConfig("Datenverwaltung_Auswertung")
-                    ConfigExcel.OutPutPath = foldername
+                    ConfigExcel.OutPutPath = exportFile
 
                     Dim dt As DataTable = m_ds.RunQuery(sql)
                     Dim ds As New DataSet("DataTool")
@@ -293,7 +293,7 @@ Public Class FAuswertungLogin
                     Dim res As MsgBoxResult = MsgBox("Excel-Tabelle wurde erfolgreich erstellt" & vbNewLine & "Wollen Sie die Excel-Tabelle öffnen?", MsgBoxStyle.Information + MsgBoxStyle.YesNo)
                     If res = MsgBoxResult.Yes Then
                         ' Opens the file with the application associated with .xlsx.
-                        System.Diagnostics.Process.Start(foldername)
+                        System.Diagnostics.Process.Start(exportFile)
                     End If
 
                 Catch ex As Exception

@@ -261,53 +261,53 @@ Public Class FFehlendeRaumzuweisung
     ''' </summary>
     Private Sub cmdDel_Click(sender As Object, e As EventArgs) Handles cmdDel.Click
         Try
-            Dim rkv_id As String = ""
+            Dim rkvIds As String = ""
             Dim sqlStr As String = ""
             'für einfaches löschen
             For Each dgRow As DataGridViewRow In dgRaum.Rows
                 ' The DataGridView looks up column names case-insensitively, so "colrkvid" finds
                 ' the column named colRKVID.
                 If dgRow.Cells("colCheck").Value = True Then
-                    rkv_id &= "'" & Convert.ToString(dgRow.Cells("colrkvid").Value).Replace("'", "''") & "',"
+                    rkvIds &= "'" & Convert.ToString(dgRow.Cells("colrkvid").Value).Replace("'", "''") & "',"
                 End If
             Next dgRow
 
             ' Removes the comma left after the last ID.
-            rkv_id = rkv_id.TrimEnd(",")
+            rkvIds = rkvIds.TrimEnd(",")
 
             ' With nothing ticked there is no prompt and no statement.
-            If rkv_id <> String.Empty Then
+            If rkvIds <> String.Empty Then
                 Dim Result As MsgBoxResult = MsgBox("Wollen Sie die Daten wirklich löschen", MsgBoxStyle.YesNo + MsgBoxStyle.Question)
 
                 If Result = MsgBoxResult.Yes Then
                     If cmbBereiche.SelectedValue = "1" Then 'Grobbelegung
-                        sqlStr = "delete from t_fm_belegflaeche where rkv_id in (" & rkv_id & ") and ber_id=1"
+                        sqlStr = "delete from t_fm_belegflaeche where rkv_id in (" & rkvIds & ") and ber_id=1"
 
                     ElseIf cmbBereiche.SelectedValue = "2" Then 'Detailbelegung
                         ' Detailbelegung rows are kept, and only their room reference is cleared
                         ' to an empty string.
-                        sqlStr = "update t_fm_belegpers_raum set rkv_id='' where rkv_id in (" & rkv_id & ")"
+                        sqlStr = "update t_fm_belegpers_raum set rkv_id='' where rkv_id in (" & rkvIds & ")"
 
                     ElseIf cmbBereiche.SelectedValue = "3" Then 'Flächenmanagement
-                        sqlStr = "delete from t_fm_belegflaeche where rkv_id in (" & rkv_id & ") and ber_id = 3"
+                        sqlStr = "delete from t_fm_belegflaeche where rkv_id in (" & rkvIds & ") and ber_id = 3"
 
                     ElseIf cmbBereiche.SelectedValue = "4" Then 'Kostenstellenmanagement
-                        sqlStr = "delete from T_FM_BELEGKOSTEN where rkv_id in (" & rkv_id & ")"
+                        sqlStr = "delete from T_FM_BELEGKOSTEN where rkv_id in (" & rkvIds & ")"
 
                     ElseIf cmbBereiche.SelectedValue = "5" Then 'Reinigungsmanagement
-                        sqlStr = "delete from T_FM_REINIGUNG where rkv_id in (" & rkv_id & ")"
+                        sqlStr = "delete from T_FM_REINIGUNG where rkv_id in (" & rkvIds & ")"
 
                     ElseIf cmbBereiche.SelectedValue = "10" Then 'Kunstgütermanagement
-                        sqlStr = "delete from T_KU_INVENTAR where rkv_id in (" & rkv_id & ")"
+                        sqlStr = "delete from T_KU_INVENTAR where rkv_id in (" & rkvIds & ")"
 
                     ElseIf cmbBereiche.SelectedValue = "11" Then 'Mietflächenmanagement/arealzuweisung
-                        sqlStr = "delete from t_miet_areal_zuw where [key] in (" & rkv_id & ")"
+                        sqlStr = "delete from t_miet_areal_zuw where [key] in (" & rkvIds & ")"
 
                     ElseIf cmbBereiche.SelectedValue = "12" Then 'Energieflächen
-                        sqlStr = "delete from T_EM_ENERGIEFLAECHEN where rkv_id in (" & rkv_id & ")"
+                        sqlStr = "delete from T_EM_ENERGIEFLAECHEN where rkv_id in (" & rkvIds & ")"
 
                     ElseIf cmbBereiche.SelectedValue = "13" Then 'Büchermanagement
-                        sqlStr = "delete from T_BU_INVENTAR where rkv_id in (" & rkv_id & ")"
+                        sqlStr = "delete from T_BU_INVENTAR where rkv_id in (" & rkvIds & ")"
 
                     End If
 

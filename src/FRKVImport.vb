@@ -109,7 +109,7 @@ Public Class FRKVImport
                         Catch ex As Exception
                             MsgBox("Fehler bei der Historiesierung der DWF-Dateien " & ex.Message, MsgBoxStyle.Information)
                         End Try
-                        Dim dir As Object = Directory.GetFiles(tSrcDWFPath, dgr.Cells("colDwfname").Value.ToString.Substring(0, tDWFLen) & "*")
+                        Dim tFiles As String() = Directory.GetFiles(tSrcDWFPath, dgr.Cells("colDwfname").Value.ToString.Substring(0, tDWFLen) & "*")
 
                         tSrcDWFPath = tSrcDWFPath & dgr.Cells("colDwfname").Value.ToString
                         If File.Exists(tSrcDWFPath) Then
@@ -127,7 +127,7 @@ Public Class FRKVImport
                             m_Meldung.Append(dgr.Cells("colDwfname").Value.ToString & " konnte nicht im expdat File gefunden werden(RKVVIEW Ordner)" & vbNewLine)
                         End If
                         'File
-                        For Each str As String In dir
+                        For Each str As String In tFiles
                             If dgr.Cells("colZiel").Value <> String.Empty Then
                                 Dim tDest As String = dgr.Cells("colZiel").Value & "\" & System.IO.Path.GetFileName(str)
                                 If File.Exists(tDest) Then
@@ -487,25 +487,25 @@ Public Class FRKVImport
             'Nur in Temp\RKVView DWF Pläne stehen
             Dim tDirInfo As New System.IO.DirectoryInfo(m_TempFolder)
             DirSearch(tDirInfo)
-            Dim tDTDXFFiles As New DataTable
-            tDTDXFFiles.Columns.Add("Sel")
-            tDTDXFFiles.Columns.Add("dwfname")
-            tDTDXFFiles.Columns.Add("dwfvorh")
-            tDTDXFFiles.Columns.Add("ziel")
+            Dim tDTDWFFiles As New DataTable
+            tDTDWFFiles.Columns.Add("Sel")
+            tDTDWFFiles.Columns.Add("dwfname")
+            tDTDWFFiles.Columns.Add("dwfvorh")
+            tDTDWFFiles.Columns.Add("ziel")
 
 
-            Dim myfr As Object = m_PluginManager.QueryInformation("nodes", "FMS Baum", "ThemeReportFiles")
-            If Not myfr Is Nothing Then
+            Dim tFmsNodes As Object = m_PluginManager.QueryInformation("nodes", "FMS Baum", "ThemeReportFiles")
+            If Not tFmsNodes Is Nothing Then
                 For Each s As String In m_ListOfDWFNames
                     Dim tpfad As String = m_ds.GetValue("Select isnull(dwf,'') from fmsproject where dwf like '%\' + @dwf + '%'", m_ds.GetNewParameter("@dwf", s))
-                    Dim dr As DataRow = tDTDXFFiles.NewRow
+                    Dim dr As DataRow = tDTDWFFiles.NewRow
                     dr.Item("Sel") = True
                     dr.Item("dwfname") = s
                     If tpfad = String.Empty Then
 
                         Dim lstDWF As New List(Of String)
 
-                        For Each tNode As TreeNode In myfr
+                        For Each tNode As TreeNode In tFmsNodes
                             SearchTreeNodes(tNode, s, lstDWF)
                         Next
                         If lstDWF.Count > 0 Then
@@ -540,9 +540,9 @@ Public Class FRKVImport
                         End If
                     End If
 
-                    tDTDXFFiles.Rows.Add(dr)
+                    tDTDWFFiles.Rows.Add(dr)
                 Next
-                dgdwf.DataSource = tDTDXFFiles
+                dgdwf.DataSource = tDTDWFFiles
             Else
                 MsgBox("Fehler beim Auslesen aus dem FMS-Baum" & vbNewLine & "Bitte kontrollieren Sie ob das Modul(FMS-Baum) geöffnet ist", MsgBoxStyle.Exclamation)
             End If
@@ -582,10 +582,10 @@ Public Class FRKVImport
                         tarea = m_ds.RunQuery(txtSQL)
                     End If
                     txtSQL = "select  distinct dwg_name from t_items_point where dwg_name like '%\" & s.Replace("'", "''") & "%' and end_date is null"
-                    Dim tp As DataTable = m_ds.RunQuery(txtSQL)
-                    If tp.Rows.Count = 0 Then
+                    Dim tpoint As DataTable = m_ds.RunQuery(txtSQL)
+                    If tpoint.Rows.Count = 0 Then
                         txtSQL = "select  distinct dwg_name from t_items_point where dwg_name like '%\" & tFilenamedwg.Replace("'", "''") & "%' and end_date is null"
-                        tp = m_ds.RunQuery(txtSQL)
+                        tpoint = m_ds.RunQuery(txtSQL)
                     End If
                     txtSQL = "select distinct  dwg_name  from rkv.T_ITEMS_DRAWING_REF where dwg_name like '%\" & s.Replace("'", "''") & "%' and end_date is null"
 
@@ -595,12 +595,12 @@ Public Class FRKVImport
                         tref = m_ds.RunQuery(txtSQL)
                     End If
                     'in diesen Tabellen sind die pfade komplett enthalten
-                    If tarea.Rows.Count > 0 OrElse tp.Rows.Count > 0 OrElse tref.Rows.Count > 0 Then
+                    If tarea.Rows.Count > 0 OrElse tpoint.Rows.Count > 0 OrElse tref.Rows.Count > 0 Then
                         dr.Item("dwgvorh") = "Ja"
                         If tarea.Rows.Count > 0 Then
                             dr.Item("dwgZielVorschlag") = tarea.Rows(0).Item("dwg_name")
-                        ElseIf tp.Rows.Count > 0 Then
-                            dr.Item("dwgZielVorschlag") = tp.Rows(0).Item("dwg_name")
+                        ElseIf tpoint.Rows.Count > 0 Then
+                            dr.Item("dwgZielVorschlag") = tpoint.Rows(0).Item("dwg_name")
                         ElseIf tref.Rows.Count > 0 Then
                             dr.Item("dwgZielVorschlag") = tref.Rows(0).Item("dwg_name")
                         End If

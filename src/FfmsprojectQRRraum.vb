@@ -228,10 +228,10 @@ Public Class FfmsprojectQRRraum
                 ElseIf IsNumeric(Filter) AndAlso Not ObjCol.DataType Is GetType(Date) Then
                     ' A comma is turned into a point because DataView expressions take a point as
                     ' the decimal separator.
-                    Dim grr As String = Filter.Replace(",", ".").TrimEnd(".").TrimStart(".")
+                    Dim mysearch As String = Filter.Replace(",", ".").TrimEnd(".").TrimStart(".")
                     ' Only values with exactly one decimal point get a numeric clause. "3,5"
                     ' becomes "col=3.5", but "12" has no point and matches text columns only.
-                    If CharCount(grr, ".") = 1 Then strFilter &= ObjCol.ColumnName & "=" & grr & " OR "
+                    If CharCount(mysearch, ".") = 1 Then strFilter &= ObjCol.ColumnName & "=" & mysearch & " OR "
                 End If
             Next
         End If
