@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-''' <summary>Job 14: project plan to stock (FProjekt2Bestand, DBLayer, FVorschau).</summary>
+''' <summary>Project plan to stock (FProjekt2Bestand, DBLayer, FVorschau).</summary>
 Public Class ProjektBestandTests
 
     ''' <summary>

@@ -1,7 +1,7 @@
 Imports System.Reflection
 Imports Ionic.Zip
 
-''' <summary>Jobs 15 (RKV import from an export file) and 16 (material import).</summary>
+''' <summary>The RKV import from an export file, and the material import.</summary>
 Public Class RkvImportTests
 
     Private Shared ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "rkvimport-test")
