@@ -419,7 +419,7 @@ Public Class FFehlendeRaumzuweisung
         ' because each term ends in a quote or a digit.
         strFilter = strFilter.TrimEnd(New Char() {"O", "R", " "})
 
-        If Not strFilter = String.Empty AndAlso m_dt IsNot Nothing Then
+        If Not strFilter = String.Empty Then
             Dim dv As New DataView(m_dt, strFilter.TrimEnd("O"), "", DataViewRowState.CurrentRows)
             TORTERIO.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider.Fill(dgRaum, dv)
             lbAnzahl.Text = "Anzahl: " & dv.Count

@@ -240,7 +240,7 @@ Public Class FfmsprojectQRRraum
         strFilter = strFilter.TrimEnd("OR ".ToCharArray)
 
         'Natur Dataview Filtern bzw. im Speicher und DatagridView zuweisen
-        If strFilter <> String.Empty AndAlso Not m_dt Is Nothing Then
+        If strFilter <> String.Empty Then
             Dim objDv As New DataView(m_dt, strFilter.TrimEnd("O"), "", DataViewRowState.CurrentRows)
             TORTERIO.RKVView.CommonUIControls.Tools.DataGridViewServiceProvider.Fill(dgStammdaten, objDv)
             lbAnzahl.Text = "Anzahl: " & objDv.Count
